@@ -36,12 +36,17 @@ Public Class IxvoLor_Licensing
     Private sPC_WindowsKey As String = "" ' windows key
     Private sPC_MACaddress As String = "" ' MAC key
     Private hdCollection() As HardDrive
+    Private LicensedModules As String = ""
+
+    Public Enum IdentifierType
+        CONFIGURE_INTERFACES = MODULE_CONFIGURATOR_INDEX
+    End Enum
 
     Friend Function LicenseStatus(ByVal iModule As Int16) As String
 
         Dim reader As System.IO.StreamReader
         Dim fileName As String = System.Reflection.Assembly.GetExecutingAssembly().Location
-        fileName = fileName.Substring(0, fileName.LastIndexOf("\"))
+        fileName = fileName.Substring(0, fileName.LastIndexOf(System.IO.Path.DirectorySeparatorChar))
 
         Dim responseStr As String = "License.dat could not be found"
 
@@ -135,6 +140,7 @@ Public Class IxvoLor_Licensing
                 End If
             End If
 
+            LicensedModules = dataStr
             nextIdx = dataStr.IndexOf(",", idx + 1)
             CustomerName = dataStr.Substring(idx + 1, nextIdx - idx - 1)
             CustomerName = CustomerName.Trim.Replace("`", ",")
@@ -272,6 +278,24 @@ Public Class IxvoLor_Licensing
 
         Return sOKstatus
 
+    End Function
+
+    ''' <summary>
+    ''' Checks the module's licence as the form above does; InterfaceList gets the licensed modules
+    ''' only from a licence that passes.
+    ''' </summary>
+    Public Function checkLicense(ByVal bVerbose As Boolean, ByVal iType As IdentifierType, ByRef strStatus As String, ByRef InterfaceList As String, ByVal bCheckPhone As Boolean, ByRef DefaultTCPPort As String, ByRef TenantConfiguredForPhone As Boolean) As Boolean
+        If Not checkLicense(bVerbose, CShort(iType), strStatus) Then Return False
+        InterfaceList = LicensedModules
+        Return True
+    End Function
+
+    Public Function encryptPassword(ByVal sPassword As String) As String
+        Return DES.Encrypt(sPassword)
+    End Function
+
+    Public Function decryptPassword(ByVal sPassword As String) As String
+        Return DES.Decrypt(sPassword)
     End Function
 
     Public Function checkEvalPeriod(ByVal bVerbose As Boolean, ByVal sDate As String, ByRef strStatus As String) As Boolean

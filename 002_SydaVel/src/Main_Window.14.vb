@@ -4,7 +4,6 @@ Imports Microsoft.VisualBasic.Compatibility
 Partial Friend Class Main_Window
     Inherits System.Windows.Forms.Form
 
-    Public Shared Property DefInstance As Main_Window
     'Start Code to print cards
 
     Private Sub cmdFindUserByZone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFindUserByZone.Click
@@ -526,7 +525,6 @@ Partial Friend Class Main_Window
     End Sub
     'I put this here to prevent 
     ' an infinite loop on the change code
-    Public Property IsInitializing As Boolean
     Private Sub cboManagementState_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboManagementState.SelectedIndexChanged
         If DefInstance.IsInitializing Then Exit Sub
 

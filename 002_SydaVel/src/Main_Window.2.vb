@@ -21,7 +21,7 @@ Partial Friend Class Main_Window
         System.Windows.Forms.Application.Run(My.Forms.Main_Window)
 	End Sub
 	Private SkipClickEvent As Boolean = False
-    Private Licenser As New Licensing_DLL.IxvoLor_Licensing
+    Private Licenser As New GetLicenseKey.IxvoLor_Licensing
 	Private Access_PhoneNumber As String = "" 'what phone number will be connected when trying to test the phone system.
 	Private WebURL As String = "http://" 'value keeps track of URL set in toolbox
     ''' <summary>
@@ -55,7 +55,7 @@ Partial Friend Class Main_Window
 	Private LocalURL As String = " "
 	Private bUsingPhoneInterface As Boolean = False
 	Private bUsingWebInterface As Boolean = False
-    Private DESModule As New Licensing_DLL.IxvoLor_Licensing
+    Private DESModule As New GetLicenseKey.IxvoLor_Licensing
 
 #Region "Windows Form Designer generated code "
 	Public Sub New()

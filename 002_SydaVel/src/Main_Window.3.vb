@@ -650,6 +650,7 @@ Partial Friend Class Main_Window
         Me.mskinpOPCDeviceAddress.Location = New System.Drawing.Point(326, 15)
         Me.mskinpOPCDeviceAddress.Name = "mskinpOPCDeviceAddress"
         Me.mskinpOPCDeviceAddress.OcxState = CType(resources.GetObject("mskinpOPCDeviceAddress.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.mskinpOPCDeviceAddress.Mask = "#######"
         Me.mskinpOPCDeviceAddress.Size = New System.Drawing.Size(51, 28)
         Me.mskinpOPCDeviceAddress.TabIndex = 95
         Me.ToolTip1.SetToolTip(Me.mskinpOPCDeviceAddress, "OPC Device")
@@ -659,6 +660,7 @@ Partial Friend Class Main_Window
         Me.mskInstanceNumber.Location = New System.Drawing.Point(378, 15)
         Me.mskInstanceNumber.Name = "mskInstanceNumber"
         Me.mskInstanceNumber.OcxState = CType(resources.GetObject("mskInstanceNumber.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.mskInstanceNumber.Mask = "###"
         Me.mskInstanceNumber.Size = New System.Drawing.Size(48, 28)
         Me.mskInstanceNumber.TabIndex = 96
         Me.ToolTip1.SetToolTip(Me.mskInstanceNumber, "Object Instance Number")
@@ -668,6 +670,7 @@ Partial Friend Class Main_Window
         Me.mskinpZoneNumber.Location = New System.Drawing.Point(8, 15)
         Me.mskinpZoneNumber.Name = "mskinpZoneNumber"
         Me.mskinpZoneNumber.OcxState = CType(resources.GetObject("mskinpZoneNumber.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.mskinpZoneNumber.Mask = "######"
         Me.mskinpZoneNumber.Size = New System.Drawing.Size(56, 28)
         Me.mskinpZoneNumber.TabIndex = 92
         Me.ToolTip1.SetToolTip(Me.mskinpZoneNumber, "Zone Number")
@@ -714,6 +717,8 @@ Partial Friend Class Main_Window
         Me.gridTenants.Location = New System.Drawing.Point(6, 15)
         Me.gridTenants.Name = "gridTenants"
         Me.gridTenants.OcxState = CType(resources.GetObject("gridTenants.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.gridTenants.Cols = 7
+        Me.gridTenants.FixedCols = 0
         Me.gridTenants.Size = New System.Drawing.Size(1147, 344)
         Me.gridTenants.TabIndex = 42
         '
@@ -1010,6 +1015,7 @@ Partial Friend Class Main_Window
         Me.mskinpFindByZone.Location = New System.Drawing.Point(603, 73)
         Me.mskinpFindByZone.Name = "mskinpFindByZone"
         Me.mskinpFindByZone.OcxState = CType(resources.GetObject("mskinpFindByZone.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.mskinpFindByZone.Mask = "######"
         Me.mskinpFindByZone.Size = New System.Drawing.Size(67, 25)
         Me.mskinpFindByZone.TabIndex = 82
         '
@@ -1360,6 +1366,8 @@ Partial Friend Class Main_Window
         Me.gridUsers.Location = New System.Drawing.Point(4, 7)
         Me.gridUsers.Name = "gridUsers"
         Me.gridUsers.OcxState = CType(resources.GetObject("gridUsers.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.gridUsers.Cols = 7
+        Me.gridUsers.FixedCols = 0
         Me.gridUsers.Size = New System.Drawing.Size(839, 441)
         Me.gridUsers.TabIndex = 38
         '
@@ -1504,6 +1512,8 @@ Partial Friend Class Main_Window
         Me.gridZones.Location = New System.Drawing.Point(13, 15)
         Me.gridZones.Name = "gridZones"
         Me.gridZones.OcxState = CType(resources.GetObject("gridZones.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.gridZones.Cols = 13
+        Me.gridZones.FixedCols = 0
         Me.gridZones.Size = New System.Drawing.Size(1111, 417)
         Me.gridZones.TabIndex = 62
         '
@@ -1719,6 +1729,8 @@ Partial Friend Class Main_Window
         Me.gridSchedule.Location = New System.Drawing.Point(10, 119)
         Me.gridSchedule.Name = "gridSchedule"
         Me.gridSchedule.OcxState = CType(resources.GetObject("gridSchedule.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.gridSchedule.Rows = 9
+        Me.gridSchedule.Cols = 25
         Me.gridSchedule.Size = New System.Drawing.Size(2212, 474)
         Me.gridSchedule.TabIndex = 23
         '
@@ -1833,6 +1845,8 @@ Partial Friend Class Main_Window
         Me.gridRates.Location = New System.Drawing.Point(0, 0)
         Me.gridRates.Name = "gridRates"
         Me.gridRates.OcxState = CType(resources.GetObject("gridRates.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.gridRates.Cols = 4
+        Me.gridRates.FixedCols = 0
         Me.gridRates.Size = New System.Drawing.Size(1164, 590)
         Me.gridRates.TabIndex = 82
         '

@@ -16,7 +16,7 @@ Partial Friend Class Main_Window
 		
 		res = False
 		
-		MsgBox("Database " & sDir & ZALDETIA_DB_File & " created. Program will now exit.")
+		MsgBox("Database " & sDir & ASI_DB_File & " created. Program will now exit.")
 		
 		End
 		

@@ -1,5 +1,5 @@
 Imports ADODB
-Imports Licensing_DLL
+Imports GetLicenseKey
 Imports System.IO
 
 Partial Friend Class Main_Window

@@ -327,7 +327,7 @@ GetOutTaDodge:
 			
 			'First Update the user table
 			
-			sQuery = "UPDATE tbl_User " & "SET fFirstName = '" & SQL_Encode(txtFirstName.Text) & "', " & "fLastName = '" & SQL_Encode(txtLastName.Text) & "', " & "fFullName = '" & SQL_Encode(txtFirstName.Text) & " " & SQL_Encode(txtLastName.Text) & "', " & "fPassword = '" & SQL_Encode(encryptPassword(txtPassword.Text)) & "', " & "fPhoneNumber = '" & strPhoneNumber & "', " & "fAccountAdministrator = " & iAdministrator & ", " & "fSuperUser = " & iSuperUser & " " & "WHERE fPK = '" & strUserPK & "'"
+			sQuery = "UPDATE tbl_User " & "SET fFirstName = '" & SQL_Encode(txtFirstName.Text) & "', " & "fLastName = '" & SQL_Encode(txtLastName.Text) & "', " & "fFullName = '" & SQL_Encode(txtFirstName.Text) & " " & SQL_Encode(txtLastName.Text) & "', " & "fPassword = '" & SQL_Encode(DESModule.encryptPassword(txtPassword.Text)) & "', " & "fPhoneNumber = '" & strPhoneNumber & "', " & "fAccountAdministrator = " & iAdministrator & ", " & "fSuperUser = " & iSuperUser & " " & "WHERE fPK = '" & strUserPK & "'"
 			
 			
 			

@@ -17,7 +17,7 @@ Partial Friend Class Main_Window
             Dim InterfaceList As String = ""
             Dim DefaultTCPPort As String = ""
             Dim TenantConfiguredForPhone As Boolean = False
-            If Licenser.checkLicense(False, Licensing_DLL.IxvoLor_Licensing.IdentifierType.CONFIGURE_INTERFACES, errorMessage, InterfaceList, False, DefaultTCPPort, TenantConfiguredForPhone) = False Then
+            If Licenser.checkLicense(False, GetLicenseKey.IxvoLor_Licensing.IdentifierType.CONFIGURE_INTERFACES, errorMessage, InterfaceList, False, DefaultTCPPort, TenantConfiguredForPhone) = False Then
                 MsgBox(errorMessage)
                 End
             Else
@@ -35,7 +35,7 @@ Partial Friend Class Main_Window
             If Directory.Exists("Logs") = False Then Directory.CreateDirectory("Logs")
             ' Str puts a leading space before the positive seconds-since-midnight value, so a log
             ' opened at 3725.5 seconds is named "ConfigureDB 3725.5.Log".
-            txtStream = New System.IO.StreamWriter("Logs/" & "ConfigureDB" & Str(Timer) & ".Log", True)
+            txtStream = New System.IO.StreamWriter("Logs/" & "ConfigureDB" & Str(VB.Timer) & ".Log", True)
             txtStream.WriteLine("Program initializing at " & Date.Now.ToString)
 
             txtOpenDB.Text = openFileDatabase.FileName

@@ -117,6 +117,7 @@ Partial Friend Class Main_Window
 	Private Const COUNTRY_CANADA As Short = 0
 	Private Const COUNTRY_USA As Short = 1
 	Private Const FORCE_DELETE As Boolean = True
+	Private Const ActiveDeletedVal As Short = 0
 	Private Const CONN_OK As Short = 1
 	Private Const NO_DEFAULT_VALUE As String = ""
 	''' <summary>
@@ -247,6 +248,23 @@ Partial Friend Class Main_Window
 	Private Const RATES_RATE_COL As Short = 1
 	Private Const RATES_UNITS_COL As Short = 2
 	Private Const RATES_TYPE_COL As Short = 3
+	Private Enum esColumnHeader
+		eshRateName = RATES_NAME_COL
+	End Enum
+	Private Enum ZoneGridColumns
+		ZoneColumn = ZONES_NUMBER_COL
+		ZoneNameColumn = ZONES_NAME_COL
+		OPCColumn = ZONES_OPCTAGNAME_COL
+		DeviceColumn = ZONES_DEVICEADDRESS_COL
+		InstanceNumberColumn = ZONES_INSTANCENUMBER_COL
+		TypeColumn = ZONES_OBJECTTYPE_COL
+		AttributeColumn = ZONES_ATTRIBUTE_COL
+		RateColumn = ZONES_BILLRATE_COL
+		UnitsColumn = ZONES_BILLUNITS_COL
+		TenantColumn = ZONES_TENANT_COL
+		BACnetFlagColumn = ZONES_ISBACNET_COL
+		BACnetDeviceColumn = ZONES_BACNETDEVICE_COL
+	End Enum
 	''' <summary>
 	''' Defaults are kept as strings. Session timeout is 5. The maximum is 10 h 0 min, or 600
 	''' minutes. The minimum is 0 h 30 min, or 30 minutes, well below the maximum.

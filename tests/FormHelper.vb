@@ -1,0 +1,120 @@
+Imports System.IO
+Imports System.Reflection
+Imports Mono.Data.Sqlite
+Imports SydaVel
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Makes Main_Window behind the licence check: its Load handler (the check) is taken off, and what
+''' Load does after the check is done here, on a fresh copy of the seed database in a working folder
+''' of its own. Message boxes are answered with Answer and their texts kept in Shown.
+''' </summary>
+Friend Class FormHelper
+    Implements IDisposable
+
+    Public ReadOnly Form As Main_Window
+    Public ReadOnly Folder As String
+    Public ReadOnly Shown As New List(Of String)
+    Public Answer As DialogResult = DialogResult.Yes
+    Public OpenResult As String
+    Private ReadOnly Answerer As New Timer With {.Interval = 20}
+    Private Shared ReadOnly Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    Public Sub New(Optional ByVal openDb As Boolean = True)
+        Folder = Path.Combine(Path.GetTempPath(), "sydavel-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(Folder, "C:/IxvoLor/DB"))
+        Directory.CreateDirectory(Path.Combine(Folder, "C:/IxvoLor/UserCards"))
+        Directory.CreateDirectory(Path.Combine(Folder, "c:/IxvoLor/UserCards/UserCards"))
+        MakeDatabase(Path.Combine(Folder, "C:/IxvoLor/DB/IxvoLor.mdb"), "")
+        Environment.CurrentDirectory = Folder
+        AddHandler Answerer.Tick, AddressOf AnswerMessageBox
+        Answerer.Start()
+        Form = New Main_Window()
+        Main_Window.DefInstance = Form
+        Dim load As [Delegate] = [Delegate].CreateDelegate(GetType(EventHandler), Form, "Main_Window_Load", False)
+        GetType(Form).GetEvent("Load").RemoveEventHandler(Form, load)
+        Form.Show()
+        SetField("fso", CreateObject("Scripting.FileSystemObject"))
+        If openDb Then OpenResult = CallPrivate("openDatabase")
+    End Sub
+
+    ''' <summary>
+    ''' The seed database from IxvoLor.sql, with extra SQL run after it.
+    ''' </summary>
+    Public Shared Sub MakeDatabase(ByVal file As String, ByVal extraSql As String)
+        Dim schema As String = IO.File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IxvoLor.sql"))
+        Using conn As New SqliteConnection("Data Source=" & file)
+            conn.Open()
+            Using cmd As New SqliteCommand(schema & extraSql, conn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Public Function Query(ByVal sql As String) As List(Of Object())
+        Dim rows As New List(Of Object())
+        Using conn As New SqliteConnection("Data Source=" & Path.Combine(Folder, "C:/IxvoLor/DB/IxvoLor.mdb"))
+            conn.Open()
+            Using cmd As New SqliteCommand(sql, conn), reader As SqliteDataReader = cmd.ExecuteReader()
+                While reader.Read()
+                    Dim row(reader.FieldCount - 1) As Object
+                    For i As Integer = 0 To reader.FieldCount - 1
+                        row(i) = If(reader.GetDataTypeName(i).StartsWith("DATE"), reader.GetString(i), reader.GetValue(i))
+                    Next
+                    rows.Add(row)
+                End While
+            End Using
+        End Using
+        Return rows
+    End Function
+
+    Public Function Scalar(ByVal sql As String) As Object
+        Dim rows As List(Of Object()) = Query(sql)
+        Return If(rows.Count = 0, Nothing, rows(0)(0))
+    End Function
+
+    Public Function GetField(ByVal name As String) As Object
+        Return GetType(Main_Window).GetField(name, Flags).GetValue(Form)
+    End Function
+
+    Public Sub SetField(ByVal name As String, ByVal value As Object)
+        GetType(Main_Window).GetField(name, Flags).SetValue(Form, value)
+    End Sub
+
+    Public Function CallPrivate(ByVal name As String, ParamArray args() As Object) As Object
+        Return GetType(Main_Window).GetMethod(name, Flags).Invoke(Form, args)
+    End Function
+
+    ''' <summary>
+    ''' Presses a button as a click does.
+    ''' </summary>
+    Public Sub Press(ByVal button As Button)
+        GetType(Button).GetMethod("OnClick", Flags).Invoke(button, {EventArgs.Empty})
+    End Sub
+
+    Public Sub Raise(ByVal target As Control, ByVal onEvent As String, ByVal args As EventArgs)
+        target.GetType().GetMethod(onEvent, Flags).Invoke(target, {args})
+    End Sub
+
+    Public Function LastShown() As String
+        Return If(Shown.Count = 0, "", Shown(Shown.Count - 1))
+    End Function
+
+    Private Sub AnswerMessageBox(ByVal sender As Object, ByVal e As EventArgs)
+        For Each open As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If open.GetType().Name <> "MessageBoxForm" OrElse Not open.Visible Then Continue For
+            Dim text As String = CStr(open.GetType().GetField("msgbox_text", Flags).GetValue(open))
+            Shown.Add(text)
+            Dim buttons() As Button = CType(open.GetType().GetField("buttons", Flags).GetValue(open), Button())
+            Dim answer As Button = buttons.FirstOrDefault(Function(b) b IsNot Nothing AndAlso b.Text.Replace("&", "") = Me.Answer.ToString())
+            If answer Is Nothing Then open.DialogResult = DialogResult.OK Else answer.PerformClick()
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Answerer.Stop()
+        Form.Dispose()
+        Main_Window.DefInstance = Nothing
+    End Sub
+End Class
