@@ -21,12 +21,29 @@ Friend Class FormHelper
     Private ReadOnly Answerer As New Timer With {.Interval = 20}
     Private Shared ReadOnly Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
 
-    Public Sub New(Optional ByVal openDb As Boolean = True)
+    ''' <summary>
+    ''' Rows a test may start from: tenant Acme with user Jane Doe (password in plain text) and
+    ''' zone 101, and zone 102 (BACnet) that nobody may use.
+    ''' </summary>
+    Public Const Sample As String = "
+INSERT INTO tbl_Zone (fPK, fZoneNumber, fName, fOPCTagName, fDeviceAddress, fInstanceNumber, rRate, fObjectCode, fAttribute, fEtherlink_Address, fBACnet, fBACnetDeviceCode)
+  VALUES ('20000000000000000001', 101, 'Lobby', 'ASI', 12, 3, '11E77790B16E431ABF1A', 'TIM', 'TimeRemaining', '', 0, 0),
+         ('20000000000000000002', 102, 'Hall', '', 13, 4, '11E77790B16E431ABF1A', '', '', '', -1, 2);
+INSERT INTO tbl_Address (fPK, fStreet, fStreet2, fStreet3, fCity, rState_Province, fZip_PostalCode, fZipMinor, fCountryOther, fDescription)
+  VALUES ('06000000000000000003', '1 Elm St', 'Suite 2', '', 'Fresno', '053A4765EDDB4B9480CB', '93650', '', '', 'Mailing Address');
+INSERT INTO tbl_Tenant (fPK, fName, rMailingAddress, rBillingAddress, rBillingContact, rSite, rSchedule)
+  VALUES ('15000000000000000001', 'Acme', '06000000000000000003', '06000000000000000003', '14000000000000000001', '', '02E2CD757C654AF4AD1E');
+INSERT INTO rel_Tenants_to_Zones (rTenant, rZone, fZoneMultiplier) VALUES ('15000000000000000001', '20000000000000000001', 1);
+INSERT INTO tbl_User (fPK, fFirstName, fLastName, fFullName, fPassword, rTenant, fLogin, fPhoneNumber, fAccountAdministrator, fSuperUser)
+  VALUES ('14000000000000000001', 'Jane', 'Doe', 'Jane Doe', 'pass1234', '15000000000000000001', 'jdoe', '5550100199', 0, 0);
+INSERT INTO rel_Users_to_Zones (rUser, rZone) VALUES ('14000000000000000001', '20000000000000000001');"
+
+    Public Sub New(Optional ByVal openDb As Boolean = True, Optional ByVal extraSql As String = Sample)
         Folder = Path.Combine(Path.GetTempPath(), "sydavel-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Path.Combine(Folder, "C:/IxvoLor/DB"))
         Directory.CreateDirectory(Path.Combine(Folder, "C:/IxvoLor/UserCards"))
         Directory.CreateDirectory(Path.Combine(Folder, "c:/IxvoLor/UserCards/UserCards"))
-        MakeDatabase(Path.Combine(Folder, "C:/IxvoLor/DB/IxvoLor.mdb"), "")
+        MakeDatabase(Path.Combine(Folder, "C:/IxvoLor/DB/IxvoLor.mdb"), extraSql)
         Environment.CurrentDirectory = Folder
         AddHandler Answerer.Tick, AddressOf AnswerMessageBox
         Answerer.Start()
@@ -91,6 +108,14 @@ Friend Class FormHelper
     ''' </summary>
     Public Sub Press(ByVal button As Button)
         GetType(Button).GetMethod("OnClick", Flags).Invoke(button, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' Clicks a tab of tabsMain, as the user does.
+    ''' </summary>
+    Public Sub ClickTab(ByVal index As Integer)
+        Form.tabsMain.SelectedIndex = index
+        Raise(Form.tabsMain, "OnClick", EventArgs.Empty)
     End Sub
 
     Public Sub Raise(ByVal target As Control, ByVal onEvent As String, ByVal args As EventArgs)

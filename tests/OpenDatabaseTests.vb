@@ -6,7 +6,7 @@ Public Class OpenDatabaseTests
     ''' </summary>
     <Fact>
     Public Sub OpensSeedDatabase()
-        Using app As New FormHelper()
+        Using app As New FormHelper(True, "")
             Assert.Equal("OK", app.OpenResult)
             Assert.Equal("Building Management", app.Form.gridTenants.TextMatrix(1, 0))
         End Using
