@@ -519,7 +519,7 @@ Partial Friend Class Main_Window
     Private Sub comboObjectType_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles comboObjectType.SelectionChangeCommitted
         ' Rebuilds the list only when the object type really changed, so re-choosing the same type
         ' keeps the current attribute selection.
-        If comboObjectType.SelectedIndex <> comboAttribute.Tag Then
+        If CStr(comboObjectType.SelectedIndex) <> comboAttribute.Tag Then
             fillAttributesCombo(CStr(comboObjectType.SelectedIndex), NO_ATTRIBUTE)
         End If
     End Sub
