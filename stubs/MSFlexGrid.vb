@@ -115,7 +115,7 @@ Namespace AxMSFlexGridLib
                 Return CurrentRow
             End Get
             Set(ByVal value As Integer)
-                MoveTo(value, CurrentCol)
+                MoveTo(value, CurrentCol, False)
             End Set
         End Property
 
@@ -124,7 +124,7 @@ Namespace AxMSFlexGridLib
                 Return CurrentCol
             End Get
             Set(ByVal value As Integer)
-                MoveTo(CurrentRow, value)
+                MoveTo(CurrentRow, value, False)
             End Set
         End Property
 
@@ -133,7 +133,7 @@ Namespace AxMSFlexGridLib
                 Return SelRow
             End Get
             Set(ByVal value As Integer)
-                ExtendTo(value, SelCol)
+                ExtendTo(value, SelCol, False)
             End Set
         End Property
 
@@ -142,7 +142,7 @@ Namespace AxMSFlexGridLib
                 Return SelCol
             End Get
             Set(ByVal value As Integer)
-                ExtendTo(SelRow, value)
+                ExtendTo(SelRow, value, False)
             End Set
         End Property
 
@@ -237,8 +237,8 @@ Namespace AxMSFlexGridLib
         ''' What a click (or a drag from row, col to rowSel, colSel) with the mouse does.
         ''' </summary>
         Public Sub ClickCell(ByVal row As Integer, ByVal col As Integer, Optional ByVal rowSel As Integer = -1, Optional ByVal colSel As Integer = -1)
-            MoveTo(row, col)
-            If rowSel >= 0 Then ExtendTo(rowSel, colSel)
+            MoveTo(row, col, True)
+            If rowSel >= 0 Then ExtendTo(rowSel, colSel, True)
             RaiseEvent ClickEvent(Me, EventArgs.Empty)
         End Sub
 
@@ -252,7 +252,10 @@ Namespace AxMSFlexGridLib
             Colors.Insert(at, c)
         End Sub
 
-        Private Sub MoveTo(ByVal row As Integer, ByVal col As Integer)
+        ''' <summary>
+        ''' EnterCell fires whenever the current cell changes; SelChange only for the mouse.
+        ''' </summary>
+        Private Sub MoveTo(ByVal row As Integer, ByVal col As Integer, ByVal byMouse As Boolean)
             Dim moved As Boolean = row <> CurrentRow OrElse col <> CurrentCol
             CurrentRow = row
             CurrentCol = col
@@ -260,14 +263,14 @@ Namespace AxMSFlexGridLib
             SelCol = col
             Invalidate()
             If moved Then RaiseEvent EnterCell(Me, EventArgs.Empty)
-            RaiseEvent SelChange(Me, EventArgs.Empty)
+            If byMouse Then RaiseEvent SelChange(Me, EventArgs.Empty)
         End Sub
 
-        Private Sub ExtendTo(ByVal row As Integer, ByVal col As Integer)
+        Private Sub ExtendTo(ByVal row As Integer, ByVal col As Integer, ByVal byMouse As Boolean)
             SelRow = row
             SelCol = col
             Invalidate()
-            RaiseEvent SelChange(Me, EventArgs.Empty)
+            If byMouse Then RaiseEvent SelChange(Me, EventArgs.Empty)
         End Sub
 
         Private Sub Changed()
@@ -313,13 +316,13 @@ Namespace AxMSFlexGridLib
             MyBase.OnMouseDown(e)
             Dim r, c As Integer
             Dragging = CellAt(e.Location, r, c)
-            If Dragging Then MoveTo(r, c)
+            If Dragging Then MoveTo(r, c, True)
         End Sub
 
         Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)
             MyBase.OnMouseMove(e)
             Dim r, c As Integer
-            If Dragging AndAlso CellAt(e.Location, r, c) AndAlso (r <> SelRow OrElse c <> SelCol) Then ExtendTo(r, c)
+            If Dragging AndAlso CellAt(e.Location, r, c) AndAlso (r <> SelRow OrElse c <> SelCol) Then ExtendTo(r, c, True)
         End Sub
 
         Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)

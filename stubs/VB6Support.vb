@@ -7,7 +7,11 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
     Public Module Support
         Private ReadOnly ItemData As New ConditionalWeakTable(Of Control, Dictionary(Of Integer, Integer))
 
+        ''' <summary>
+        ''' As VB6's List(-1), no item (index -1) gives "".
+        ''' </summary>
         Public Function GetItemString(ByVal list As Control, ByVal index As Integer) As String
+            If index < 0 Then Return ""
             Dim items As IList = If(TypeOf list Is ComboBox, CType(CType(list, ComboBox).Items, IList), CType(list, ListBox).Items)
             Return items(index).ToString()
         End Function
