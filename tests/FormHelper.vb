@@ -43,6 +43,7 @@ INSERT INTO rel_Users_to_Zones (rUser, rZone) VALUES ('14000000000000000001', '2
         Directory.CreateDirectory(Path.Combine(Folder, "C:/IxvoLor/DB"))
         Directory.CreateDirectory(Path.Combine(Folder, "C:/IxvoLor/UserCards"))
         Directory.CreateDirectory(Path.Combine(Folder, "c:/IxvoLor/UserCards/UserCards"))
+        Directory.CreateDirectory(Path.Combine(Folder, "C:/IxvoLor/UserCards/UserCards"))
         MakeDatabase(Path.Combine(Folder, "C:/IxvoLor/DB/IxvoLor.mdb"), extraSql)
         Environment.CurrentDirectory = Folder
         AddHandler Answerer.Tick, AddressOf AnswerMessageBox

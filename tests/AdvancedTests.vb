@@ -1,0 +1,101 @@
+Imports System.IO
+Imports SydaVel
+
+Public Class AdvancedTests
+    ''' <summary>
+    ''' C1, C2: the Advanced tab shows the configuration; saving needs a state, writes it with the
+    ''' intro letter, and empties an install folder that doesn't exist.
+    ''' </summary>
+    <Fact>
+    Public Sub ShowAndSaveConfiguration()
+        Using app As New FormHelper()
+            Dim f As Main_Window = app.Form
+            File.WriteAllText("IntroLetter.txt", "Hello")
+            app.ClickTab(6)
+            Assert.Equal("Building Management", f.txtPropMgrName.Text)
+            Assert.Equal("Service Provider", f.txtServiceProviderName.Text)
+            Assert.Equal("2.8f", f.txtDBVersion.Text.Trim())
+            Assert.Equal("CA", f.cboManagementState.Text)
+            Assert.Equal("http://localhost/", f.txtURL.Text)
+            Assert.Equal("Hello", f.txtUserIntroLetter.Text)
+            f.cboManagementState.SelectedIndex = -1
+            app.Press(f.btnUpdateConfiguration)
+            Assert.Equal("Please select a State/Province", app.LastShown())
+            f.cboManagementState.SelectedIndex = f.cboManagementState.FindStringExact("NV")
+            f.txtPropMgrName.Text = "New Management"
+            f.txtUserIntroLetter.Text = "Welcome"
+            f.txtInstallFolder.Text = Path.Combine(app.Folder, "none")
+            Dim before As Integer = app.Shown.Count
+            app.Press(f.btnUpdateConfiguration)
+            Assert.True(app.Shown.Count > before)
+            Assert.Equal("Welcome", File.ReadAllText("IntroLetter.txt"))
+            app.ClickTab(0)
+            app.ClickTab(6)
+            Assert.Equal("New Management", f.txtPropMgrName.Text)
+            Assert.Equal("NV", f.cboManagementState.Text)
+            Assert.Equal("", f.txtInstallFolder.Text)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' C4: the tenant/user data file lists each tenant in capitals with its users.
+    ''' </summary>
+    <Fact>
+    Public Sub WriteTenantUserData()
+        Using app As New FormHelper()
+            app.ClickTab(6)
+            app.Press(app.Form.btnWriteTenantUserData)
+            Dim text As String = File.ReadAllText("TenantUserData_" & Date.Today.ToString("MMddyy") & ".txt")
+            Assert.Contains("ACME", text)
+            Assert.Contains("Doe, Jane, pass1234, 101", text)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' C5: a tab click passes the evaluation check on today's date and loads the tab.
+    ''' </summary>
+    <Fact>
+    Public Sub TabClickChecksEvaluationAndLoads()
+        Using app As New FormHelper()
+            Assert.True(CType(app.GetField("Licenser"), GetLicenseKey.IxvoLor_Licensing).runningEvalLicense)
+            app.Query("INSERT INTO tbl_BillingRate (fPK, fName, fRate, rUnits, rControlType) VALUES ('11000000000000000009', 'Late', 2, '18A8A3F0B6554E83B1C3', '17B2EFAF6F854211BDD5')")
+            app.ClickTab(4)
+            Assert.Equal(3, app.Form.gridRates.Rows)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' U8: the selected user's card is written (the print that follows fails without a printer);
+    ''' with no user selected, the prompt.
+    ''' </summary>
+    <Fact>
+    Public Sub PrintUserCard()
+        Using app As New FormHelper()
+            Dim f As Main_Window = app.Form
+            app.ClickTab(1)
+            f.gridUsers.Row = 0
+            app.Press(f.cmdPrintUserCard)
+            Assert.Equal("Please select a user by clicking in the grid, or search by password or zone", app.LastShown())
+            f.gridUsers.ClickCell(1, 0)
+            app.Press(f.cmdPrintUserCard)
+            Dim card As String = File.ReadAllText(Path.Combine(app.Folder, "C:/IxvoLor/UserCards/JaneDoe_HowTo.txt"))
+            Assert.Contains("Jane Doe", card)
+            Assert.Contains("jdoe", card)
+            Assert.Contains("101", card)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' U9: a card for each user with zones, in the UserCards folder.
+    ''' </summary>
+    <Fact>
+    Public Sub WriteAllUserCards()
+        Using app As New FormHelper()
+            app.ClickTab(1)
+            app.Press(app.Form.btnPrintAll)
+            Dim cards() As String = Directory.GetFiles(app.Folder, "*.txt", SearchOption.AllDirectories).Where(Function(c) c.Contains("UserCards/UserCards/")).ToArray()
+            Assert.Equal({"Acme_Jane Doe.txt"}, cards.Select(Function(c) Path.GetFileName(c)).ToArray())
+            Assert.Contains("101", File.ReadAllText(cards(0)))
+        End Using
+    End Sub
+End Class
