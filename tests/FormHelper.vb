@@ -123,6 +123,16 @@ INSERT INTO rel_Users_to_Zones (rUser, rZone) VALUES ('14000000000000000001', '2
         target.GetType().GetMethod(onEvent, Flags).Invoke(target, {args})
     End Sub
 
+    ''' <summary>
+    ''' The row whose first cell holds the text, or -1.
+    ''' </summary>
+    Public Shared Function Row(ByVal grid As AxMSFlexGridLib.AxMSFlexGrid, ByVal first As String) As Integer
+        For r As Integer = 1 To grid.Rows - 1
+            If grid.TextMatrix(r, 0) = first Then Return r
+        Next
+        Return -1
+    End Function
+
     Public Function LastShown() As String
         Return If(Shown.Count = 0, "", Shown(Shown.Count - 1))
     End Function

@@ -1,13 +1,6 @@
 Imports SydaVel
 
 Public Class TenantUserTests
-    Private Shared Function Row(ByVal grid As AxMSFlexGridLib.AxMSFlexGrid, ByVal first As String) As Integer
-        For r As Integer = 1 To grid.Rows - 1
-            If grid.TextMatrix(r, 0) = first Then Return r
-        Next
-        Return -1
-    End Function
-
     ''' <summary>
     ''' T1, T2: the tenant list, and a click on a tenant showing it.
     ''' </summary>
@@ -15,7 +8,7 @@ Public Class TenantUserTests
     Public Sub ListAndShowTenant()
         Using app As New FormHelper()
             Dim f As Main_Window = app.Form
-            Dim r As Integer = Row(f.gridTenants, "Acme")
+            Dim r As Integer = FormHelper.Row(f.gridTenants, "Acme")
             Assert.Equal({"Acme", "1 Elm St, Suite 2", "Fresno, CA  93650", "USA", "101", "Default", "Jane Doe"}, Enumerable.Range(0, 7).Select(Function(c) f.gridTenants.TextMatrix(r, c)).ToArray())
             f.gridTenants.ClickCell(r, 0)
             Assert.Equal("Acme", f.txtTenantName.Text)
@@ -53,7 +46,7 @@ Public Class TenantUserTests
             f.comboTenantSchedule.SelectedIndex = 0
             f.lvZones.Items(1).Checked = True
             app.Press(f.cmdAddTenant)
-            Dim r As Integer = Row(f.gridTenants, "Zenith")
+            Dim r As Integer = FormHelper.Row(f.gridTenants, "Zenith")
             Assert.Equal("Reno, NV  89501", f.gridTenants.TextMatrix(r, 2).Trim())
             Assert.Equal("102", f.gridTenants.TextMatrix(r, 4))
         End Using
@@ -66,17 +59,17 @@ Public Class TenantUserTests
     Public Sub UpdateAndDeleteTenant()
         Using app As New FormHelper()
             Dim f As Main_Window = app.Form
-            f.gridTenants.ClickCell(Row(f.gridTenants, "Acme"), 0)
+            f.gridTenants.ClickCell(FormHelper.Row(f.gridTenants, "Acme"), 0)
             f.txtTenantName.Text = "Acme West"
             f.txtCity.Text = "Oakland"
             f.lvZones.Items(1).Checked = True
             app.Press(f.cmdUpdateTenant)
-            Dim r As Integer = Row(f.gridTenants, "Acme West")
+            Dim r As Integer = FormHelper.Row(f.gridTenants, "Acme West")
             Assert.Equal("Oakland, CA  93650", f.gridTenants.TextMatrix(r, 2).Trim())
             Assert.Equal("101, 102", f.gridTenants.TextMatrix(r, 4))
             f.gridTenants.ClickCell(r, 0)
             app.Press(f.cmdDeleteTenant)
-            Assert.Equal(-1, Row(f.gridTenants, "Acme West"))
+            Assert.Equal(-1, FormHelper.Row(f.gridTenants, "Acme West"))
             Assert.Equal(True, app.Scalar("SELECT fDeleted <> 0 FROM tbl_Tenant WHERE fPK = '15000000000000000001'") = 1L)
             Assert.Equal(0L, app.Scalar("SELECT COUNT(*) FROM rel_Tenants_to_Zones WHERE rTenant = '15000000000000000001'"))
         End Using
@@ -149,7 +142,7 @@ Public Class TenantUserTests
             f.txtLogin.Text = "slee"
             f.listTenantZones.SetItemChecked(0, True)
             app.Press(f.cmdAddUser)
-            Dim r As Integer = Row(f.gridUsers, "Sam Lee")
+            Dim r As Integer = FormHelper.Row(f.gridUsers, "Sam Lee")
             Assert.Equal("Yes", f.gridUsers.TextMatrix(r, 6))
             Assert.Equal("101", f.gridUsers.TextMatrix(r, 4))
         End Using
@@ -189,7 +182,7 @@ Public Class TenantUserTests
             app.ClickTab(1)
             f.gridUsers.ClickCell(1, 0)
             app.Press(f.cmdDeleteUser)
-            Assert.Equal(-1, Row(f.gridUsers, "Jane Doe"))
+            Assert.Equal(-1, FormHelper.Row(f.gridUsers, "Jane Doe"))
             Assert.Equal(0L, app.Scalar("SELECT COUNT(*) FROM rel_Users_to_Zones"))
             Assert.Equal("", app.Scalar("SELECT rBillingContact FROM tbl_Tenant WHERE fPK = '15000000000000000001'"))
         End Using

@@ -1,13 +1,6 @@
 Imports SydaVel
 
 Public Class ZoneRateTests
-    Private Shared Function Row(ByVal grid As AxMSFlexGridLib.AxMSFlexGrid, ByVal first As String) As Integer
-        For r As Integer = 1 To grid.Rows - 1
-            If grid.TextMatrix(r, 0) = first Then Return r
-        Next
-        Return -1
-    End Function
-
     Private Shared Sub FillZone(ByVal f As Main_Window, ByVal number As String, ByVal device As String, ByVal instance As String)
         f.mskinpZoneNumber.CtlText = number
         f.txtZoneName.Text = "Annex"
@@ -25,9 +18,9 @@ Public Class ZoneRateTests
         Using app As New FormHelper()
             Dim f As Main_Window = app.Form
             app.ClickTab(2)
-            Dim r As Integer = Row(f.gridZones, "101")
+            Dim r As Integer = FormHelper.Row(f.gridZones, "101")
             Assert.Equal({"101", "Lobby", "ASI", "12", "3", "TIM", "TimeRemaining", "Default", "0 $/hour", "Acme"}, Enumerable.Range(0, 10).Select(Function(c) f.gridZones.TextMatrix(r, c).Trim()).ToArray())
-            Assert.Equal("n/a", f.gridZones.TextMatrix(Row(f.gridZones, "102"), 9).Trim())
+            Assert.Equal("n/a", f.gridZones.TextMatrix(FormHelper.Row(f.gridZones, "102"), 9).Trim())
             f.gridZones.ClickCell(r, 0)
             Assert.Equal("101", f.mskinpZoneNumber.ClipText)
             Assert.Equal("12", f.mskinpOPCDeviceAddress.ClipText)
@@ -37,7 +30,7 @@ Public Class ZoneRateTests
             Assert.Equal("TimeRemaining", f.comboAttribute.Text)
             Assert.Equal("Default", f.comboRate.Text)
             Assert.True(f.cmdUpdateZone.Enabled)
-            f.gridZones.ClickCell(Row(f.gridZones, "102"), 0)
+            f.gridZones.ClickCell(FormHelper.Row(f.gridZones, "102"), 0)
             Assert.True(f.isBACnet.Checked)
         End Using
     End Sub
@@ -72,7 +65,7 @@ Public Class ZoneRateTests
             Assert.StartsWith("The value (300.1.2) is not a valid IP address", app.LastShown())
             f.txtIPAddress.Text = ""
             app.Press(f.cmdAddZone)
-            Dim r As Integer = Row(f.gridZones, "200")
+            Dim r As Integer = FormHelper.Row(f.gridZones, "200")
             Assert.Equal("Annex", f.gridZones.TextMatrix(r, 1).Trim())
         End Using
     End Sub
@@ -85,17 +78,17 @@ Public Class ZoneRateTests
         Using app As New FormHelper()
             Dim f As Main_Window = app.Form
             app.ClickTab(2)
-            f.gridZones.ClickCell(Row(f.gridZones, "101"), 0)
+            f.gridZones.ClickCell(FormHelper.Row(f.gridZones, "101"), 0)
             f.txtZoneName.Text = "Lobby East"
             f.mskinpOPCDeviceAddress.CtlText = "70000"
             app.Press(f.cmdUpdateZone)
-            Assert.Equal("Lobby", f.gridZones.TextMatrix(Row(f.gridZones, "101"), 1).Trim())
+            Assert.Equal("Lobby", f.gridZones.TextMatrix(FormHelper.Row(f.gridZones, "101"), 1).Trim())
             f.mskinpOPCDeviceAddress.CtlText = "40"
             app.Press(f.cmdUpdateZone)
-            Dim r As Integer = Row(f.gridZones, "101")
+            Dim r As Integer = FormHelper.Row(f.gridZones, "101")
             Assert.Equal("Lobby East", f.gridZones.TextMatrix(r, 1).Trim())
             Assert.Equal("40", f.gridZones.TextMatrix(r, 3).Trim())
-            f.gridZones.ClickCell(Row(f.gridZones, "102"), 0)
+            f.gridZones.ClickCell(FormHelper.Row(f.gridZones, "102"), 0)
             f.mskinpOPCDeviceAddress.CtlText = "70000"
             app.Press(f.cmdUpdateZone)
             Assert.Equal(70000L, app.Scalar("SELECT fDeviceAddress FROM tbl_Zone WHERE fZoneNumber = 102"))
@@ -110,9 +103,9 @@ Public Class ZoneRateTests
         Using app As New FormHelper()
             Dim f As Main_Window = app.Form
             app.ClickTab(2)
-            f.gridZones.ClickCell(Row(f.gridZones, "101"), 0)
+            f.gridZones.ClickCell(FormHelper.Row(f.gridZones, "101"), 0)
             app.Press(f.cmdDeleteZone)
-            Assert.Equal(-1, Row(f.gridZones, "101"))
+            Assert.Equal(-1, FormHelper.Row(f.gridZones, "101"))
             Assert.Equal(0L, app.Scalar("SELECT (SELECT COUNT(*) FROM rel_Users_to_Zones) + (SELECT COUNT(*) FROM rel_Tenants_to_Zones) + (SELECT COUNT(*) FROM tbl_Zone WHERE fZoneNumber = 101)"))
         End Using
     End Sub
@@ -150,7 +143,7 @@ Public Class ZoneRateTests
         Using app As New FormHelper(True, "INSERT INTO tbl_BillingRate (fPK, fName, fRate, rUnits, rControlType) VALUES ('11000000000000000001', 'Evening', 12.05, '18A8A3F0B6554E83B1C3', '17B2EFAF6F854211BDD5');")
             Dim f As Main_Window = app.Form
             app.ClickTab(4)
-            Dim r As Integer = Row(f.gridRates, "Evening")
+            Dim r As Integer = FormHelper.Row(f.gridRates, "Evening")
             Assert.Equal("$/hour", f.gridRates.TextMatrix(r, 2).Trim())
             Assert.Equal("HVAC", f.gridRates.TextMatrix(r, 3).Trim())
             f.gridRates.ClickCell(r, 0)
@@ -188,16 +181,16 @@ Public Class ZoneRateTests
             Assert.Equal("Duplicate name not allowed", app.LastShown())
             f.txtRateName.Text = "Night"
             app.Press(f.cmdAddRate)
-            Dim r As Integer = Row(f.gridRates, "Night")
+            Dim r As Integer = FormHelper.Row(f.gridRates, "Night")
             Assert.True(r > 0)
-            f.gridRates.ClickCell(Row(f.gridRates, "Default"), 0)
+            f.gridRates.ClickCell(FormHelper.Row(f.gridRates, "Default"), 0)
             f.txtRateDollars.Text = "3"
             f.txtRateCents.Text = "25"
             app.Press(f.cmdUpdateRate)
-            Assert.Equal("3.25", f.gridRates.TextMatrix(Row(f.gridRates, "Default"), 1).Trim())
-            f.gridRates.ClickCell(Row(f.gridRates, "Default"), 0)
+            Assert.Equal("3.25", f.gridRates.TextMatrix(FormHelper.Row(f.gridRates, "Default"), 1).Trim())
+            f.gridRates.ClickCell(FormHelper.Row(f.gridRates, "Default"), 0)
             app.Press(f.cmdDeleteRate)
-            Assert.Equal(-1, Row(f.gridRates, "Default"))
+            Assert.Equal(-1, FormHelper.Row(f.gridRates, "Default"))
             Assert.Equal(0L, app.Scalar("SELECT COUNT(*) FROM tbl_Zone WHERE rRate <> ''"))
         End Using
     End Sub
