@@ -77,7 +77,7 @@ Namespace ADODB
 
     Public Class Field
         Public Name As String
-        Public Value As Object
+        Public Property Value As Object
     End Class
 
     Public Class Fields

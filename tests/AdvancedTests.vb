@@ -38,6 +38,27 @@ Public Class AdvancedTests
     End Sub
 
     ''' <summary>
+    ''' C3: the folder picked in the folder dialog fills the install folder box.
+    ''' </summary>
+    <Fact>
+    Public Sub PickInstallFolder()
+        Using app As New FormHelper(), picker As New Timer With {.Interval = 50}
+            Dim f As Main_Window = app.Form
+            app.ClickTab(6)
+            AddHandler picker.Tick, Sub()
+                                        Dim open As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.Visible AndAlso o.Text = "Browse For Folder")
+                                        If open Is Nothing Then Return
+                                        picker.Stop()
+                                        f.browserInstallFolder.SelectedPath = app.Folder
+                                        open.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                    End Sub
+            picker.Start()
+            app.Press(f.btnInstallFolder)
+            Assert.Equal(app.Folder, f.txtInstallFolder.Text)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' C4: the tenant/user data file lists each tenant in capitals with its users.
     ''' </summary>
     <Fact>
@@ -65,8 +86,8 @@ Public Class AdvancedTests
     End Sub
 
     ''' <summary>
-    ''' U8: the selected user's card is written (the print that follows fails without a printer);
-    ''' with no user selected, the prompt.
+    ''' U8: the selected user's card, with the tenant and its weekly schedule, is written (the print
+    ''' that follows fails without a printer); with no user selected, the prompt.
     ''' </summary>
     <Fact>
     Public Sub PrintUserCard()
@@ -76,10 +97,12 @@ Public Class AdvancedTests
             f.gridUsers.Row = 0
             app.Press(f.cmdPrintUserCard)
             Assert.Equal("Please select a user by clicking in the grid, or search by password or zone", app.LastShown())
+            app.Query("INSERT INTO tbl_Schedule_Segments (fPK, rSchedule, fStartHour, rScheduleState) VALUES ('12000000000000000002', '02E2CD757C654AF4AD1E', 18, '220F3B7965544F388BCD'), ('12000000000000000003', '02E2CD757C654AF4AD1E', 24, '2290897FF2B94B8795EB')")
             f.gridUsers.ClickCell(1, 0)
             app.Press(f.cmdPrintUserCard)
             Dim card As String = File.ReadAllText(Path.Combine(app.Folder, "C:/IxvoLor/UserCards/JaneDoe_HowTo.txt"))
-            Assert.Contains("Jane Doe", card)
+            Assert.Contains("Jane Doe (Acme)", card)
+            Assert.Contains(" 6pm to 12 Midnight (on) Monday", card)
             Assert.Contains("jdoe", card)
             Assert.Contains("101", card)
         End Using
