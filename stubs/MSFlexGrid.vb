@@ -233,15 +233,6 @@ Namespace AxMSFlexGridLib
             RowValues(row) = value
         End Sub
 
-        ''' <summary>
-        ''' What a click (or a drag from row, col to rowSel, colSel) with the mouse does.
-        ''' </summary>
-        Public Sub ClickCell(ByVal row As Integer, ByVal col As Integer, Optional ByVal rowSel As Integer = -1, Optional ByVal colSel As Integer = -1)
-            MoveTo(row, col, True)
-            If rowSel >= 0 Then ExtendTo(rowSel, colSel, True)
-            RaiseEvent ClickEvent(Me, EventArgs.Empty)
-        End Sub
-
         Private Sub InsertRow(ByVal at As Integer)
             Dim r(ColCount - 1) As String
             For j As Integer = 0 To ColCount - 1

@@ -25,9 +25,8 @@ Public Class AdvancedTests
             f.txtPropMgrName.Text = "New Management"
             f.txtUserIntroLetter.Text = "Welcome"
             f.txtInstallFolder.Text = Path.Combine(app.Folder, "none")
-            Dim before As Integer = app.Shown.Count
             app.Press(f.btnUpdateConfiguration)
-            Assert.True(app.Shown.Count > before)
+            Assert.Equal("The install folder (" & Path.Combine(app.Folder, "none") & ") could not be found. Create the folder before saving this configuration value.The default value (C:\IxvoLor\WebServer\IxvoLor\) will be saved at this time.", app.LastShown())
             Assert.Equal("Welcome", File.ReadAllText("IntroLetter.txt"))
             app.ClickTab(0)
             app.ClickTab(6)
@@ -73,12 +72,12 @@ Public Class AdvancedTests
     End Sub
 
     ''' <summary>
-    ''' C5: a tab click passes the evaluation check on today's date and loads the tab.
+    ''' C5: a tab click checks the licence's evaluation date; one not yet reached lets the tab load.
     ''' </summary>
     <Fact>
     Public Sub TabClickChecksEvaluationAndLoads()
         Using app As New FormHelper()
-            Assert.True(CType(app.GetField("Licenser"), GetLicenseKey.IxvoLor_Licensing).runningEvalLicense)
+            CType(app.GetField("Licenser"), GetLicenseKey.IxvoLor_Licensing).EvaluationDate = Date.Today.AddDays(30).ToString("M/d/yyyy")
             app.Query("INSERT INTO tbl_BillingRate (fPK, fName, fRate, rUnits, rControlType) VALUES ('11000000000000000009', 'Late', 2, '18A8A3F0B6554E83B1C3', '17B2EFAF6F854211BDD5')")
             app.ClickTab(4)
             Assert.Equal(3, app.Form.gridRates.Rows)
@@ -98,7 +97,7 @@ Public Class AdvancedTests
             app.Press(f.cmdPrintUserCard)
             Assert.Equal("Please select a user by clicking in the grid, or search by password or zone", app.LastShown())
             app.Query("INSERT INTO tbl_Schedule_Segments (fPK, rSchedule, fStartHour, rScheduleState) VALUES ('12000000000000000002', '02E2CD757C654AF4AD1E', 18, '220F3B7965544F388BCD'), ('12000000000000000003', '02E2CD757C654AF4AD1E', 24, '2290897FF2B94B8795EB')")
-            f.gridUsers.ClickCell(1, 0)
+            app.ClickCell(f.gridUsers, 1, 0)
             app.Press(f.cmdPrintUserCard)
             Dim card As String = File.ReadAllText(Path.Combine(app.Folder, "C:/IxvoLor/UserCards/JaneDoe_HowTo.txt"))
             Assert.Contains("Jane Doe (Acme)", card)

@@ -124,6 +124,26 @@ INSERT INTO rel_Users_to_Zones (rUser, rZone) VALUES ('14000000000000000001', '2
     End Sub
 
     ''' <summary>
+    ''' Clicks a grid's cell, or drags from it to rowSel, colSel, through the grid's mouse events.
+    ''' </summary>
+    Public Sub ClickCell(ByVal grid As AxMSFlexGridLib.AxMSFlexGrid, ByVal row As Integer, ByVal col As Integer, Optional ByVal rowSel As Integer = -1, Optional ByVal colSel As Integer = -1)
+        Raise(grid, "OnMouseDown", CellPoint(grid, row, col))
+        If rowSel >= 0 Then Raise(grid, "OnMouseMove", CellPoint(grid, rowSel, colSel))
+        Raise(grid, "OnMouseUp", CellPoint(grid, If(rowSel >= 0, rowSel, row), If(rowSel >= 0, colSel, col)))
+    End Sub
+
+    ''' <summary>
+    ''' The mouse at the middle of a cell, as the grid lays its rows and columns out.
+    ''' </summary>
+    Private Function CellPoint(ByVal grid As AxMSFlexGridLib.AxMSFlexGrid, ByVal row As Integer, ByVal col As Integer) As MouseEventArgs
+        Dim height As Integer = CInt(grid.GetType().GetField("RowHeight", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing))
+        Dim width As Func(Of Integer, Integer) = Function(c) CInt(grid.GetType().GetMethod("ColumnWidth", Flags).Invoke(grid, {c}))
+        Dim x As Integer = Enumerable.Range(0, col).Sum(width) + width(col) \ 2
+        Dim line As Integer = If(row < grid.FixedRows, row, grid.FixedRows + row - grid.TopRow)
+        Return New MouseEventArgs(MouseButtons.Left, 1, x, line * height + height \ 2, 0)
+    End Function
+
+    ''' <summary>
     ''' The row whose first cell holds the text, or -1.
     ''' </summary>
     Public Shared Function Row(ByVal grid As AxMSFlexGridLib.AxMSFlexGrid, ByVal first As String) As Integer

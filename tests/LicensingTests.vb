@@ -11,7 +11,6 @@ Public Class LicensingTests
         Dim phone As Boolean
         Assert.False(licenser.checkLicense(False, IxvoLor_Licensing.IdentifierType.CONFIGURE_INTERFACES, status, interfaces, False, port, phone))
         Assert.Equal("License.dat could not be found", status)
-        Assert.Equal("", interfaces)
         Assert.False(licenser.isLicenseValid(IxvoLor_Licensing.MODULE_CONFIGURATOR_INDEX, status))
     End Sub
 

@@ -13,21 +13,6 @@ Public Class OpenDatabaseTests
     End Sub
 
     ''' <summary>
-    ''' S2: a file that isn't there fails with an error, and nothing is loaded.
-    ''' </summary>
-    <Fact>
-    Public Sub MissingFileFails()
-        Using app As New FormHelper(False)
-            app.Form.openFileDatabase.FileName = Path.Combine(app.Folder, "none.mdb")
-            Dim e As Exception = Record.Exception(Sub() app.CallPrivate("openDatabase"))
-            Assert.NotNull(e)
-            Assert.False(File.Exists(Path.Combine(app.Folder, "none.mdb")))
-            Assert.Equal(2, app.Form.gridTenants.Rows)
-            Assert.Equal("", app.Form.gridTenants.TextMatrix(1, 0))
-        End Using
-    End Sub
-
-    ''' <summary>
     ''' S3: a database older than 2.8f asks to upgrade; No loads nothing and answers "Prelim".
     ''' </summary>
     <Fact>

@@ -10,7 +10,7 @@ Public Class TenantUserTests
             Dim f As Main_Window = app.Form
             Dim r As Integer = FormHelper.Row(f.gridTenants, "Acme")
             Assert.Equal({"Acme", "1 Elm St, Suite 2", "Fresno, CA  93650", "USA", "101", "Default", "Jane Doe"}, Enumerable.Range(0, 7).Select(Function(c) f.gridTenants.TextMatrix(r, c)).ToArray())
-            f.gridTenants.ClickCell(r, 0)
+            app.ClickCell(f.gridTenants, r, 0)
             Assert.Equal("Acme", f.txtTenantName.Text)
             Assert.Equal("Suite 2", f.txtStreet2.Text)
             Assert.Equal("Fresno", f.txtCity.Text)
@@ -59,7 +59,7 @@ Public Class TenantUserTests
     Public Sub UpdateAndDeleteTenant()
         Using app As New FormHelper()
             Dim f As Main_Window = app.Form
-            f.gridTenants.ClickCell(FormHelper.Row(f.gridTenants, "Acme"), 0)
+            app.ClickCell(f.gridTenants, FormHelper.Row(f.gridTenants, "Acme"), 0)
             f.txtTenantName.Text = "Acme West"
             f.txtCity.Text = "Oakland"
             f.lvZones.Items(1).Checked = True
@@ -67,7 +67,7 @@ Public Class TenantUserTests
             Dim r As Integer = FormHelper.Row(f.gridTenants, "Acme West")
             Assert.Equal("Oakland, CA  93650", f.gridTenants.TextMatrix(r, 2).Trim())
             Assert.Equal("101, 102", f.gridTenants.TextMatrix(r, 4))
-            f.gridTenants.ClickCell(r, 0)
+            app.ClickCell(f.gridTenants, r, 0)
             app.Press(f.cmdDeleteTenant)
             Assert.Equal(-1, FormHelper.Row(f.gridTenants, "Acme West"))
             Assert.Equal(True, app.Scalar("SELECT fDeleted <> 0 FROM tbl_Tenant WHERE fPK = '15000000000000000001'") = 1L)
@@ -76,14 +76,17 @@ Public Class TenantUserTests
     End Sub
 
     ''' <summary>
-    ''' T6: a character other than a letter, digit, space or underscore is taken out of the name.
+    ''' T6: the dash and ampersand stay; a character a file name can't hold is taken out, with a message.
     ''' </summary>
     <Fact>
     Public Sub TenantNameCharacters()
         Using app As New FormHelper()
-            app.Form.txtTenantName.Text = "Ac#me"
+            app.Form.txtTenantName.Text = "Smith & Sons-Ltd"
+            Assert.Equal("Smith & Sons-Ltd", app.Form.txtTenantName.Text)
+            Assert.Empty(app.Shown)
+            app.Form.txtTenantName.Text = "Ac/me"
             Assert.Equal("Acme", app.Form.txtTenantName.Text)
-            Assert.NotEmpty(app.Shown)
+            Assert.Equal("Invalid character deleted, use only alphanumeric characters, spaces, and dash, underbar or ampersand characters.", app.LastShown())
         End Using
     End Sub
 
@@ -97,7 +100,7 @@ Public Class TenantUserTests
             app.ClickTab(1)
             Assert.Equal(2, f.gridUsers.Rows)
             Assert.Equal({"Jane Doe", "Acme", "jdoe", "********", "101", "(555) 010-0199", "No"}, Enumerable.Range(0, 7).Select(Function(c) f.gridUsers.TextMatrix(1, c)).ToArray())
-            f.gridUsers.ClickCell(1, 0)
+            app.ClickCell(f.gridUsers, 1, 0)
             Assert.Equal("Jane", f.txtFirstName.Text)
             Assert.Equal("Doe", f.txtLastName.Text)
             Assert.Equal("Acme", f.comboUserTenant.Text)
@@ -156,7 +159,7 @@ Public Class TenantUserTests
         Using app As New FormHelper()
             Dim f As Main_Window = app.Form
             app.ClickTab(1)
-            f.gridUsers.ClickCell(1, 0)
+            app.ClickCell(f.gridUsers, 1, 0)
             f.txtFirstName.Text = "Janet"
             f.txtPassword.Text = "newpass9"
             f.chkboxAdministrator.Checked = True
@@ -164,11 +167,11 @@ Public Class TenantUserTests
             Assert.Equal("Janet Doe", f.gridUsers.TextMatrix(1, 0))
             Assert.Equal("Yes", f.gridUsers.TextMatrix(1, 6))
             Assert.Equal("newpass9", New GetLicenseKey.IxvoLor_Licensing().decryptPassword(CStr(app.Scalar("SELECT fPassword FROM tbl_User WHERE fPK = '14000000000000000001'"))))
-            f.gridUsers.ClickCell(1, 0)
+            app.ClickCell(f.gridUsers, 1, 0)
             f.comboUserTenant.SelectedIndex = f.comboUserTenant.FindStringExact("Building Management")
             app.Press(f.cmdUpdateUser)
             Assert.Equal("Acme", f.gridUsers.TextMatrix(1, 1))
-            Assert.NotEmpty(app.Shown)
+            Assert.Equal("Cannot change the tenant a user is associated to.  You can revert this user to tenant ""Acme"" to update user data, or delete this user and add a new one at tenant ""Building Management"".", app.LastShown())
         End Using
     End Sub
 
@@ -180,7 +183,7 @@ Public Class TenantUserTests
         Using app As New FormHelper()
             Dim f As Main_Window = app.Form
             app.ClickTab(1)
-            f.gridUsers.ClickCell(1, 0)
+            app.ClickCell(f.gridUsers, 1, 0)
             app.Press(f.cmdDeleteUser)
             Assert.Equal(-1, FormHelper.Row(f.gridUsers, "Jane Doe"))
             Assert.Equal(0L, app.Scalar("SELECT COUNT(*) FROM rel_Users_to_Zones"))
@@ -200,7 +203,7 @@ INSERT INTO rel_Users_to_Zones (rUser, rZone) VALUES ('14000000000000000002', '2
             app.ClickTab(1)
             f.txtSearchUser.Text = ""
             app.Press(f.cmdFindUser)
-            Assert.NotEmpty(app.Shown)
+            Assert.Equal("Enter a partial user name or login to search for", app.LastShown())
             f.txtSearchUser.Text = "doe"
             app.Press(f.cmdFindUser)
             Dim first As String = f.txtFirstName.Text

@@ -21,7 +21,7 @@ Public Class ZoneRateTests
             Dim r As Integer = FormHelper.Row(f.gridZones, "101")
             Assert.Equal({"101", "Lobby", "ASI", "12", "3", "TIM", "TimeRemaining", "Default", "0 $/hour", "Acme"}, Enumerable.Range(0, 10).Select(Function(c) f.gridZones.TextMatrix(r, c).Trim()).ToArray())
             Assert.Equal("n/a", f.gridZones.TextMatrix(FormHelper.Row(f.gridZones, "102"), 9).Trim())
-            f.gridZones.ClickCell(r, 0)
+            app.ClickCell(f.gridZones, r, 0)
             Assert.Equal("101", f.mskinpZoneNumber.ClipText)
             Assert.Equal("12", f.mskinpOPCDeviceAddress.ClipText)
             Assert.Equal("3", f.mskInstanceNumber.ClipText)
@@ -30,7 +30,7 @@ Public Class ZoneRateTests
             Assert.Equal("TimeRemaining", f.comboAttribute.Text)
             Assert.Equal("Default", f.comboRate.Text)
             Assert.True(f.cmdUpdateZone.Enabled)
-            f.gridZones.ClickCell(FormHelper.Row(f.gridZones, "102"), 0)
+            app.ClickCell(f.gridZones, FormHelper.Row(f.gridZones, "102"), 0)
             Assert.True(f.isBACnet.Checked)
         End Using
     End Sub
@@ -78,7 +78,7 @@ Public Class ZoneRateTests
         Using app As New FormHelper()
             Dim f As Main_Window = app.Form
             app.ClickTab(2)
-            f.gridZones.ClickCell(FormHelper.Row(f.gridZones, "101"), 0)
+            app.ClickCell(f.gridZones, FormHelper.Row(f.gridZones, "101"), 0)
             f.txtZoneName.Text = "Lobby East"
             f.mskinpOPCDeviceAddress.CtlText = "70000"
             app.Press(f.cmdUpdateZone)
@@ -88,7 +88,7 @@ Public Class ZoneRateTests
             Dim r As Integer = FormHelper.Row(f.gridZones, "101")
             Assert.Equal("Lobby East", f.gridZones.TextMatrix(r, 1).Trim())
             Assert.Equal("40", f.gridZones.TextMatrix(r, 3).Trim())
-            f.gridZones.ClickCell(FormHelper.Row(f.gridZones, "102"), 0)
+            app.ClickCell(f.gridZones, FormHelper.Row(f.gridZones, "102"), 0)
             f.mskinpOPCDeviceAddress.CtlText = "70000"
             app.Press(f.cmdUpdateZone)
             Assert.Equal(70000L, app.Scalar("SELECT fDeviceAddress FROM tbl_Zone WHERE fZoneNumber = 102"))
@@ -103,7 +103,7 @@ Public Class ZoneRateTests
         Using app As New FormHelper()
             Dim f As Main_Window = app.Form
             app.ClickTab(2)
-            f.gridZones.ClickCell(FormHelper.Row(f.gridZones, "101"), 0)
+            app.ClickCell(f.gridZones, FormHelper.Row(f.gridZones, "101"), 0)
             app.Press(f.cmdDeleteZone)
             Assert.Equal(-1, FormHelper.Row(f.gridZones, "101"))
             Assert.Equal(0L, app.Scalar("SELECT (SELECT COUNT(*) FROM rel_Users_to_Zones) + (SELECT COUNT(*) FROM rel_Tenants_to_Zones) + (SELECT COUNT(*) FROM tbl_Zone WHERE fZoneNumber = 101)"))
@@ -146,7 +146,7 @@ Public Class ZoneRateTests
             Dim r As Integer = FormHelper.Row(f.gridRates, "Evening")
             Assert.Equal("$/hour", f.gridRates.TextMatrix(r, 2).Trim())
             Assert.Equal("HVAC", f.gridRates.TextMatrix(r, 3).Trim())
-            f.gridRates.ClickCell(r, 0)
+            app.ClickCell(f.gridRates, r, 0)
             Assert.Equal("Evening", f.txtRateName.Text)
             Assert.Equal("12", f.txtRateDollars.Text)
             Assert.Equal("05", f.txtRateCents.Text)
@@ -156,8 +156,8 @@ Public Class ZoneRateTests
     End Sub
 
     ''' <summary>
-    ''' R3, R4, R5: add (units, type and a new name required), update, and delete clearing the zones'
-    ''' rate.
+    ''' R3, R4, R5: add (units, type and a name new in any case required), update, and delete clearing
+    ''' the zones' rate.
     ''' </summary>
     <Fact>
     Public Sub AddUpdateDeleteRate()
@@ -176,19 +176,19 @@ Public Class ZoneRateTests
             app.Press(f.cmdAddRate)
             Assert.Equal("Please select the type for this rate, e.g. HVAC + Lighting", app.LastShown())
             f.comboRateType.SelectedIndex = 0
-            f.txtRateName.Text = "Default"
+            f.txtRateName.Text = "DEFAULT"
             app.Press(f.cmdAddRate)
             Assert.Equal("Duplicate name not allowed", app.LastShown())
             f.txtRateName.Text = "Night"
             app.Press(f.cmdAddRate)
             Dim r As Integer = FormHelper.Row(f.gridRates, "Night")
             Assert.True(r > 0)
-            f.gridRates.ClickCell(FormHelper.Row(f.gridRates, "Default"), 0)
+            app.ClickCell(f.gridRates, FormHelper.Row(f.gridRates, "Default"), 0)
             f.txtRateDollars.Text = "3"
             f.txtRateCents.Text = "25"
             app.Press(f.cmdUpdateRate)
             Assert.Equal("3.25", f.gridRates.TextMatrix(FormHelper.Row(f.gridRates, "Default"), 1).Trim())
-            f.gridRates.ClickCell(FormHelper.Row(f.gridRates, "Default"), 0)
+            app.ClickCell(f.gridRates, FormHelper.Row(f.gridRates, "Default"), 0)
             app.Press(f.cmdDeleteRate)
             Assert.Equal(-1, FormHelper.Row(f.gridRates, "Default"))
             Assert.Equal(0L, app.Scalar("SELECT COUNT(*) FROM tbl_Zone WHERE rRate <> ''"))

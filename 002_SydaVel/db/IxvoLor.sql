@@ -1,41 +1,42 @@
 -- The IxvoLor database at version 2.8f, for SQLite (the ADODB stand-in opens it as the Access file):
 -- sqlite3 C:/IxvoLor/DB/IxvoLor.mdb < IxvoLor.sql
 -- As in Jet, a BIT column never holds Null and starts at 0 (True is -1).
-CREATE TABLE tbl_Configuration (fManagementCompany varchar(100), fServiceProvider varchar(100),
-  fServiceProviderPhone varchar(20), fDatabaseVersion varchar(12), fLastInvoiceNumber INTEGER,
-  rManagementCompanyAddress varchar(20), fDBKey varchar(255), fWebURL varchar(255) DEFAULT 'http://',
-  rMasterTenant varchar(20) DEFAULT '', fSessionTimeout INTEGER DEFAULT 5,
-  fInstallFolder varchar(255) DEFAULT 'c:\IxvoLor\webServer\IxvoLor\',
+-- As in Jet, text compares and sorts without regard to case (COLLATE NOCASE).
+CREATE TABLE tbl_Configuration (fManagementCompany varchar(100) COLLATE NOCASE, fServiceProvider varchar(100) COLLATE NOCASE,
+  fServiceProviderPhone varchar(20) COLLATE NOCASE, fDatabaseVersion varchar(12) COLLATE NOCASE, fLastInvoiceNumber INTEGER,
+  rManagementCompanyAddress varchar(20) COLLATE NOCASE, fDBKey varchar(255) COLLATE NOCASE, fWebURL varchar(255) COLLATE NOCASE DEFAULT 'http://',
+  rMasterTenant varchar(20) COLLATE NOCASE DEFAULT '', fSessionTimeout INTEGER DEFAULT 5,
+  fInstallFolder varchar(255) COLLATE NOCASE DEFAULT 'c:\IxvoLor\webServer\IxvoLor\',
   fMAXRequestHours INTEGER DEFAULT 10, fMAXRequestMinutes INTEGER DEFAULT 0,
   fMINRequestHours INTEGER DEFAULT 0, fMINRequestMinutes INTEGER DEFAULT 30,
-  fManagementPhone varchar(20), fManagementEmail varchar(70), fUseNewInvoiceCalculator BIT NOT NULL DEFAULT 0,
-  fLocalURL varchar(100), fAccessPhoneNumber varchar(30), fInputTimeoutIntervals INTEGER,
+  fManagementPhone varchar(20) COLLATE NOCASE, fManagementEmail varchar(70) COLLATE NOCASE, fUseNewInvoiceCalculator BIT NOT NULL DEFAULT 0,
+  fLocalURL varchar(100) COLLATE NOCASE, fAccessPhoneNumber varchar(30) COLLATE NOCASE, fInputTimeoutIntervals INTEGER,
   fMaxCallLengthIntervals INTEGER, fMaxRetryLimit INTEGER);
-CREATE TABLE tbl_Address (fPK varchar(20), fStreet varchar(100), fStreet2 varchar(100), fStreet3 varchar(100),
-  fCity varchar(50), rState_Province varchar(20), fZip_PostalCode varchar(20), fZipMinor varchar(10),
-  fCountryOther varchar(50), fDescription varchar(50), fDeleted BIT NOT NULL DEFAULT 0);
-CREATE TABLE tbl_State_Province_Country (fPK varchar(20), fStateCode2 varchar(2), fCountryName varchar(50));
-CREATE TABLE tbl_Tenant (fPK varchar(20), fName varchar(100), rMailingAddress varchar(20), rBillingAddress varchar(20),
-  rBillingContact varchar(20), rSite varchar(20), rSchedule varchar(20), fDeleted BIT NOT NULL DEFAULT 0,
-  fLogoFile varchar(255) DEFAULT '', fSupervisorTenant BIT NOT NULL DEFAULT 0, fFlatRateBilling DOUBLE DEFAULT 0.0);
-CREATE TABLE tbl_User (fPK varchar(20), fFirstName varchar(50), fLastName varchar(50), fFullName varchar(100),
-  fPassword varchar(255), rTenant varchar(20), fLogin varchar(40), fPhoneNumber varchar(30),
+CREATE TABLE tbl_Address (fPK varchar(20) COLLATE NOCASE, fStreet varchar(100) COLLATE NOCASE, fStreet2 varchar(100) COLLATE NOCASE, fStreet3 varchar(100) COLLATE NOCASE,
+  fCity varchar(50) COLLATE NOCASE, rState_Province varchar(20) COLLATE NOCASE, fZip_PostalCode varchar(20) COLLATE NOCASE, fZipMinor varchar(10) COLLATE NOCASE,
+  fCountryOther varchar(50) COLLATE NOCASE, fDescription varchar(50) COLLATE NOCASE, fDeleted BIT NOT NULL DEFAULT 0);
+CREATE TABLE tbl_State_Province_Country (fPK varchar(20) COLLATE NOCASE, fStateCode2 varchar(2) COLLATE NOCASE, fCountryName varchar(50) COLLATE NOCASE);
+CREATE TABLE tbl_Tenant (fPK varchar(20) COLLATE NOCASE, fName varchar(100) COLLATE NOCASE, rMailingAddress varchar(20) COLLATE NOCASE, rBillingAddress varchar(20) COLLATE NOCASE,
+  rBillingContact varchar(20) COLLATE NOCASE, rSite varchar(20) COLLATE NOCASE, rSchedule varchar(20) COLLATE NOCASE, fDeleted BIT NOT NULL DEFAULT 0,
+  fLogoFile varchar(255) COLLATE NOCASE DEFAULT '', fSupervisorTenant BIT NOT NULL DEFAULT 0, fFlatRateBilling DOUBLE DEFAULT 0.0);
+CREATE TABLE tbl_User (fPK varchar(20) COLLATE NOCASE, fFirstName varchar(50) COLLATE NOCASE, fLastName varchar(50) COLLATE NOCASE, fFullName varchar(100) COLLATE NOCASE,
+  fPassword varchar(255) COLLATE NOCASE, rTenant varchar(20) COLLATE NOCASE, fLogin varchar(40) COLLATE NOCASE, fPhoneNumber varchar(30) COLLATE NOCASE,
   fAccountAdministrator BIT NOT NULL DEFAULT 0, fSuperUser BIT NOT NULL DEFAULT 0, fDeleted BIT NOT NULL DEFAULT 0,
-  fIndirectLogin BIT NOT NULL DEFAULT 0, rRootUser varchar(20), fEmail varchar(255));
-CREATE TABLE tbl_Zone (fPK varchar(20), fZoneNumber INTEGER, fName varchar(100), fOPCTagName varchar(100),
-  fDeviceAddress INTEGER, fInstanceNumber INTEGER, fDeleted BIT NOT NULL DEFAULT 0, rRate varchar(20),
-  fObjectCode varchar(20), fAttribute varchar(50), fEtherlink_Address varchar(20), fBACnet BIT NOT NULL DEFAULT 0,
-  fBACnetDeviceCode INTEGER, rRelatedZone varchar(20));
-CREATE TABLE rel_Tenants_to_Zones (rTenant varchar(20), rZone varchar(20), fZoneMultiplier DOUBLE);
-CREATE TABLE rel_Users_to_Zones (rUser varchar(20), rZone varchar(20));
-CREATE TABLE tbl_BillingRate (fPK varchar(20), fName varchar(100), fRate DOUBLE, rUnits varchar(20), rControlType varchar(20));
-CREATE TABLE tbl_BillingUnits (fPK varchar(20), fName varchar(50));
-CREATE TABLE tbl_ControlType (fPK varchar(20), fName varchar(50));
-CREATE TABLE tbl_BACnetDevices (fPK varchar(20), fCode INTEGER, fName varchar(60));
-CREATE TABLE tbl_Schedule (fPK varchar(20), fName varchar(100), rCreator varchar(20), fDeleted BIT NOT NULL DEFAULT 0);
-CREATE TABLE tbl_Schedule_Segments (fPK varchar(20), rSchedule varchar(20), fStartHour INTEGER,
-  fStartMinute INTEGER DEFAULT 0, rScheduleState varchar(20));
-CREATE TABLE tbl_Holidays (fPK varchar(20), fHoliday DATETIME, fDescription varchar(100));
+  fIndirectLogin BIT NOT NULL DEFAULT 0, rRootUser varchar(20) COLLATE NOCASE, fEmail varchar(255) COLLATE NOCASE);
+CREATE TABLE tbl_Zone (fPK varchar(20) COLLATE NOCASE, fZoneNumber INTEGER, fName varchar(100) COLLATE NOCASE, fOPCTagName varchar(100) COLLATE NOCASE,
+  fDeviceAddress INTEGER, fInstanceNumber INTEGER, fDeleted BIT NOT NULL DEFAULT 0, rRate varchar(20) COLLATE NOCASE,
+  fObjectCode varchar(20) COLLATE NOCASE, fAttribute varchar(50) COLLATE NOCASE, fEtherlink_Address varchar(20) COLLATE NOCASE, fBACnet BIT NOT NULL DEFAULT 0,
+  fBACnetDeviceCode INTEGER, rRelatedZone varchar(20) COLLATE NOCASE);
+CREATE TABLE rel_Tenants_to_Zones (rTenant varchar(20) COLLATE NOCASE, rZone varchar(20) COLLATE NOCASE, fZoneMultiplier DOUBLE);
+CREATE TABLE rel_Users_to_Zones (rUser varchar(20) COLLATE NOCASE, rZone varchar(20) COLLATE NOCASE);
+CREATE TABLE tbl_BillingRate (fPK varchar(20) COLLATE NOCASE, fName varchar(100) COLLATE NOCASE, fRate DOUBLE, rUnits varchar(20) COLLATE NOCASE, rControlType varchar(20) COLLATE NOCASE);
+CREATE TABLE tbl_BillingUnits (fPK varchar(20) COLLATE NOCASE, fName varchar(50) COLLATE NOCASE);
+CREATE TABLE tbl_ControlType (fPK varchar(20) COLLATE NOCASE, fName varchar(50) COLLATE NOCASE);
+CREATE TABLE tbl_BACnetDevices (fPK varchar(20) COLLATE NOCASE, fCode INTEGER, fName varchar(60) COLLATE NOCASE);
+CREATE TABLE tbl_Schedule (fPK varchar(20) COLLATE NOCASE, fName varchar(100) COLLATE NOCASE, rCreator varchar(20) COLLATE NOCASE, fDeleted BIT NOT NULL DEFAULT 0);
+CREATE TABLE tbl_Schedule_Segments (fPK varchar(20) COLLATE NOCASE, rSchedule varchar(20) COLLATE NOCASE, fStartHour INTEGER,
+  fStartMinute INTEGER DEFAULT 0, rScheduleState varchar(20) COLLATE NOCASE);
+CREATE TABLE tbl_Holidays (fPK varchar(20) COLLATE NOCASE, fHoliday DATETIME, fDescription varchar(100) COLLATE NOCASE);
 
 INSERT INTO tbl_State_Province_Country (fPK, fStateCode2, fCountryName) VALUES
 ('05000000000000000001', 'AL', 'USA'),

@@ -80,7 +80,7 @@ Partial Friend Class Main_Window
         ' The evaluation period is checked on every tab click. When it has expired, the message is
         ' shown and the process ends.
         If Licenser.runningEvalLicense Then
-            If Not Licenser.checkEvalPeriod(False, DateTime.Now.ToShortDateString, sAssertion) Then
+            If Not Licenser.checkEvalPeriod(False, Licenser.EvaluationDate, sAssertion) Then
                 MsgBox(sAssertion)
                 End
             End If

@@ -9,11 +9,13 @@ Partial Friend Class Main_Window
     Inherits System.Windows.Forms.Form
 
     Private Sub txtTenantName_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtTenantName.TextChanged
-        ' Anything other than letters, digits, underscore and whitespace is taken out.
+        ' Anything other than letters, digits, underscore and whitespace triggers the cleaning
+        ' call. That includes the dash and ampersand the message lists as allowed, and whether
+        ' they survive depends on Clean_FileName_Input.
         If System.Text.RegularExpressions.Regex.IsMatch(txtTenantName.Text, "[^a-zA-Z_0-9_\s]") Then
             'there is at least one invalid characte
             Dim sTemp As String
-            sTemp = Utility.Clean_Input(txtTenantName.Text)
+            sTemp = Utility.Clean_FileName_Input(txtTenantName.Text)
             If txtTenantName.Text <> sTemp Then
                 Dim iSel As Integer
                 iSel = txtTenantName.SelectionStart
