@@ -27,4 +27,32 @@ Public Class OpenDatabaseTests
             Assert.Equal("", app.Form.gridTenants.TextMatrix(1, 0))
         End Using
     End Sub
+
+    ''' <summary>
+    ''' S3: a 2.7k database, upgraded on Yes, reaches 2.8f with the columns and tables the steps add,
+    ''' and the overrides since 2016 are copied with their start, end and zone name; it then loads.
+    ''' </summary>
+    <Fact>
+    Public Sub UpgradesFrom27k()
+        Dim columns As String = "(fPK varchar(20), rZone varchar(20), fStartDate DATETIME, fStartTime DATETIME, fEndDate DATETIME, fEndTime DATETIME, eventstart DATETIME, eventend DATETIME, name varchar(100), zone INTEGER)"
+        Using app As New FormHelper(True, "
+ALTER TABLE tbl_Configuration DROP COLUMN fLocalURL;
+UPDATE tbl_Configuration SET fDatabaseVersion = '2.7k';
+CREATE TABLE tbl_Reports (fPK varchar(20), fEnabled BIT);
+INSERT INTO tbl_Reports VALUES ('30000000000000000016', -1);
+CREATE TABLE tbl_Executed_Overrides " & columns & ";
+CREATE TABLE tbl_Executed_Overrides_OLD " & columns & ";
+INSERT INTO tbl_Zone (fPK, fZoneNumber, fName, fOPCTagName, fDeviceAddress, fInstanceNumber, rRate, fObjectCode, fAttribute, fEtherlink_Address)
+  VALUES ('20000000000000000012', 12, 'Lobby', 'ASI', 12, 3, '', 'TIM', 'TimeRemaining', '');
+INSERT INTO tbl_Executed_Overrides_OLD (fPK, rZone, fStartDate, fStartTime, fEndDate, fEndTime) VALUES
+  ('40000000000000000001', '20000000000000000012', '2016-03-01 00:00:00', '1899-12-30 18:00:00', '2016-03-02 00:00:00', '1899-12-30 01:30:00'),
+  ('40000000000000000002', '20000000000000000012', '2015-06-01 00:00:00', '1899-12-30 18:00:00', '2015-06-01 00:00:00', '1899-12-30 19:00:00');")
+            Assert.Equal("OK", app.OpenResult)
+            Assert.Equal("2.8f", app.Scalar("SELECT fDatabaseVersion FROM tbl_Configuration"))
+            Assert.Equal({0L, 0L, 0L}, app.Query("SELECT (SELECT COUNT(*) FROM tbl_PasswordReset) + (SELECT COUNT(*) FROM tbl_Notifications), COUNT(fLocalURL), SUM(fEmailNotifications) FROM tbl_Configuration, tbl_User")(0))
+            Assert.Equal({"40000000000000000001", "2016-03-01 18:00:00", "2016-03-02 01:30:00", "12 - Lobby", 12L}, app.Query("SELECT fPK, eventstart, eventend, name, zone FROM tbl_Executed_Overrides")(0))
+            Assert.Equal(1, app.Query("SELECT * FROM tbl_Executed_Overrides").Count)
+            Assert.Equal("Building Management", app.Form.gridTenants.TextMatrix(1, 0))
+        End Using
+    End Sub
 End Class
