@@ -81,7 +81,7 @@ Namespace ADODB
         ''' quoted text, &amp; joins text, + goes to JETPLUS and LEFT(x, n) to SUBSTR. Jet's UPDATE
         ''' with INNER JOIN becomes UPDATE ... FROM; ALTER TABLE with several columns, one statement
         ''' a column; ALTER COLUMN rebuilds the table; SELECT * INTO t IN 'file' copies the table
-        ''' into the named file.
+        ''' into the named file; INSERT INTO t SELECT * FROM s appends by the names of s's columns.
         ''' </summary>
         Private Function Translate(ByVal sql As String) As List(Of String)
             sql = Regex.Replace(sql, "'(\d{1,2}/\d{1,2}/\d{4})'", AddressOf IsoDate)
@@ -94,13 +94,16 @@ Namespace ADODB
             End If
             m = Regex.Match(sql, "^\s*ALTER\s+TABLE\s+(\w+)\s+(ADD|DROP\s+COLUMN)\s+(.+)$", options)
             If m.Success Then
-                Return Items(m.Groups(3).Value).Select(Function(item) "ALTER TABLE " & m.Groups(1).Value & " " & m.Groups(2).Value & " " & item).ToList()
+                Return Items(m.Groups(3).Value).Select(Function(item) "ALTER TABLE " & m.Groups(1).Value & " " & m.Groups(2).Value & " " & SeedColumn(item)).ToList()
+            End If
+            m = Regex.Match(sql, "^\s*INSERT\s+INTO\s+(\w+)\s+SELECT\s+\*\s+FROM\s+(\w+)(.*)$", options)
+            If m.Success Then
+                Dim names As String = String.Join(", ", TableColumns(m.Groups(2).Value).Select(Function(c) Regex.Match(c, "^\S+").Value))
+                Return New List(Of String) From {"INSERT INTO " & m.Groups(1).Value & " (" & names & ") SELECT " & names & " FROM " & m.Groups(2).Value & m.Groups(3).Value}
             End If
             m = Regex.Match(sql, "^\s*ALTER\s+TABLE\s+(\w+)\s+ALTER\s+COLUMN\s+(\w+)\s+(.+)$", options)
             If m.Success Then
-                Dim create As String = TableSql(m.Groups(1).Value)
-                Dim start As Integer = create.IndexOf("("c) + 1
-                Dim columns As List(Of String) = Items(create.Substring(start, create.LastIndexOf(")"c) - start))
+                Dim columns As List(Of String) = TableColumns(m.Groups(1).Value)
                 Dim i As Integer = columns.FindIndex(Function(c) Regex.IsMatch(c, "^\[?" & m.Groups(2).Value & "\b", RegexOptions.IgnoreCase))
                 If i < 0 Then Throw New COMException("no such column: " & m.Groups(2).Value, &H80040E10)
                 columns(i) = m.Groups(2).Value & " " & m.Groups(3).Value.Trim()
@@ -127,6 +130,24 @@ Namespace ADODB
         ''' </summary>
         Private Shared Function Items(ByVal list As String) As List(Of String)
             Return Regex.Matches(list, "(?:'[^']*'|\([^()]*\)|[^,'(])+").Cast(Of Match).Select(Function(i) i.Value.Trim()).Where(Function(i) i <> "").ToList()
+        End Function
+
+        ''' <summary>
+        ''' A column that ALTER TABLE adds, kept as the seed keeps its kind: a BIT is never Null and
+        ''' starts at 0, and text compares without regard to case.
+        ''' </summary>
+        Private Shared Function SeedColumn(ByVal column As String) As String
+            column = Regex.Replace(column, "^(\S+\s+BIT)\b", "$1 NOT NULL DEFAULT 0", RegexOptions.IgnoreCase)
+            Return Regex.Replace(column, "^(\S+\s+varchar\(\d+\))", "$1 COLLATE NOCASE", RegexOptions.IgnoreCase)
+        End Function
+
+        ''' <summary>
+        ''' The column definitions of a table, as its CREATE TABLE gives them.
+        ''' </summary>
+        Private Function TableColumns(ByVal table As String) As List(Of String)
+            Dim create As String = TableSql(table)
+            Dim start As Integer = create.IndexOf("("c) + 1
+            Return Items(create.Substring(start, create.LastIndexOf(")"c) - start))
         End Function
 
         Private Function TableSql(ByVal table As String) As String

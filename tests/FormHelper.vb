@@ -58,10 +58,10 @@ INSERT INTO rel_Users_to_Zones (rUser, rZone) VALUES ('14000000000000000001', '2
     End Sub
 
     ''' <summary>
-    ''' The seed database from IxvoLor.sql, with extra SQL run after it.
+    ''' The seed database from IxvoLor.sql (or another SQL file beside the tests), with extra SQL run after it.
     ''' </summary>
-    Public Shared Sub MakeDatabase(ByVal file As String, ByVal extraSql As String)
-        Dim schema As String = IO.File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IxvoLor.sql"))
+    Public Shared Sub MakeDatabase(ByVal file As String, ByVal extraSql As String, Optional ByVal sqlFile As String = "IxvoLor.sql")
+        Dim schema As String = IO.File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, sqlFile))
         Using conn As New SqliteConnection("Data Source=" & file)
             conn.Open()
             Using cmd As New SqliteCommand(schema & extraSql, conn)

@@ -55,4 +55,26 @@ INSERT INTO tbl_Executed_Overrides_OLD (fPK, rZone, fStartDate, fStartTime, fEnd
             Assert.Equal("Building Management", app.Form.gridTenants.TextMatrix(1, 0))
         End Using
     End Sub
+
+    ''' <summary>
+    ''' S3: a database from before the version stamp (1.0.5), upgraded on Yes, goes through every step
+    ''' to 2.8f with no message after the question, the report tables coming from Reports_Data.mdb.
+    ''' </summary>
+    <Fact>
+    Public Sub UpgradesFrom105()
+        Using app As New FormHelper(False, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IxvoLor-1.0.5.sql")))
+            FormHelper.MakeDatabase(Path.Combine(app.Folder, "C:/IxvoLor/DB/Reports_Data.mdb"), "", "Reports_Data.sql")
+            Assert.Equal("OK", app.CallPrivate("openDatabase"))
+            Assert.Equal({"The database structure is not current.  Upgrade to current version (2.8f) now?"}, app.Shown)
+            Assert.Equal({"2.8f", "Harbor Point Properties"}, app.Query("SELECT fDatabaseVersion, fManagementCompany FROM tbl_Configuration")(0))
+            Assert.Equal(4L, app.Scalar("SELECT fInstanceNumber FROM tbl_Zone WHERE fZoneNumber = 2"))
+            Dim user() As Object = Assert.Single(app.Query("SELECT fLogin, fPassword FROM tbl_User"))
+            Assert.Equal("ALee", user(0))
+            Assert.Equal(1L, app.Scalar("SELECT COUNT(*) FROM tbl_User WHERE fLogin = 'alee'"))
+            Assert.Equal("harbor42", New GetLicenseKey.IxvoLor_Licensing().decryptPassword(CStr(user(1))))
+            Assert.Equal({"40000000000000000001", "2016-03-01 18:00:00", "2 - Gym"}, Assert.Single(app.Query("SELECT fPK, eventstart, name FROM tbl_Executed_Overrides")))
+            app.ClickTab(2)
+            Assert.Equal({"1", "2"}, {app.Form.gridZones.TextMatrix(1, 0), app.Form.gridZones.TextMatrix(2, 0)})
+        End Using
+    End Sub
 End Class

@@ -147,7 +147,6 @@ Partial Friend Class Main_Window
                     ' Street and city are set to single spaces as placeholders.
                     activeConn.Execute("INSERT INTO tbl_Address(fPK, fStreet, fCity, rState_Province, fDescription) " &
                                        " VALUES ('" & streetKey & "', ' ', ' ', '" & stateKey & "', 'Mailing Address')")
-                    activeConn.Execute("ALTER TABLE tbl_User ADD fPhoneNumber varchar(30)")
                     activeConn.Execute("ALTER TABLE tbl_Pending_Overrides ADD fOverrideType INTEGER")
                     activeConn.Execute("UPDATE tbl_Configuration SET rManagementCompanyAddress = '" & streetKey & "', fDatabaseVersion = '1.07'")
 
@@ -155,7 +154,7 @@ Partial Friend Class Main_Window
                 End If
                 If DBversionNumber = "1.0.7" Then
                     activeConn.Execute("ALTER TABLE tbl_User ADD fPhoneNumber varchar(30)")
-                    DBversionNumber = "1.08"
+                    DBversionNumber = "1.0.8"
                 End If
                 If DBversionNumber = "1.0.8" OrElse DBversionNumber = "1.0.9" OrElse DBversionNumber = "1.1.0" OrElse DBversionNumber = "1.1.2" OrElse DBversionNumber = "1.2" Then
                     ' it is possible that the database is not at version 1.2 - the objective for this stage is to move fCallConfirmedDate and fCallConfirmedTime 
