@@ -14,6 +14,7 @@ Namespace ADODB
     End Enum
 
     Public Enum DataTypeEnum
+        adDate = 7
         adVarWChar = 202
     End Enum
 

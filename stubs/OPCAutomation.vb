@@ -50,14 +50,21 @@ Namespace OPCAutomation
         End Property
     End Class
 
+    ''' <summary>
+    ''' A group name is taken until RemoveAll, as on the server.
+    ''' </summary>
     Public Class OPCGroups
         Public DefaultGroupUpdateRate As Integer
+        Private ReadOnly Names As New List(Of String)
 
         Public Function Add(ByVal Name As String) As OPCGroup
+            If Names.Contains(Name) Then Throw New Runtime.InteropServices.COMException("OPC_E_DUPLICATENAME", &HC004000C)
+            Names.Add(Name)
             Return New OPCGroup
         End Function
 
         Public Sub RemoveAll()
+            Names.Clear()
         End Sub
     End Class
 

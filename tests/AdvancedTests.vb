@@ -37,6 +37,26 @@ Public Class AdvancedTests
     End Sub
 
     ''' <summary>
+    ''' C1, C2: a configuration with no management address still shows; saving twice keeps one
+    ''' management address and the phone settings that have no box on the tab.
+    ''' </summary>
+    <Fact>
+    Public Sub ConfigurationWithoutAddress()
+        Using app As New FormHelper()
+            Dim f As Main_Window = app.Form
+            app.Query("UPDATE tbl_Configuration SET rManagementCompanyAddress = NULL, fAccessPhoneNumber = '5550100', fMaxCallLengthIntervals = 4, fMaxRetryLimit = 3, fInputTimeoutIntervals = 5")
+            Dim addresses As Long = CLng(app.Scalar("SELECT COUNT(*) FROM tbl_Address"))
+            app.ClickTab(6)
+            Assert.Equal("Building Management", f.txtPropMgrName.Text)
+            f.cboManagementState.SelectedIndex = f.cboManagementState.FindStringExact("NV")
+            app.Press(f.btnUpdateConfiguration)
+            app.Press(f.btnUpdateConfiguration)
+            Assert.Equal(addresses + 1, app.Scalar("SELECT COUNT(*) FROM tbl_Address"))
+            Assert.Equal({"5550100", 4L, 3L, 5L, 1L}, app.Query("SELECT fAccessPhoneNumber, fMaxCallLengthIntervals, fMaxRetryLimit, fInputTimeoutIntervals, (SELECT COUNT(*) FROM tbl_Address WHERE fPK = rManagementCompanyAddress) FROM tbl_Configuration")(0))
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' C3: the folder picked in the folder dialog fills the install folder box.
     ''' </summary>
     <Fact>
@@ -58,7 +78,7 @@ Public Class AdvancedTests
     End Sub
 
     ''' <summary>
-    ''' C4: the tenant/user data file lists each tenant in capitals with its users.
+    ''' C4: the tenant/user data file lists each tenant in capitals with its users, passwords hidden.
     ''' </summary>
     <Fact>
     Public Sub WriteTenantUserData()
@@ -67,7 +87,8 @@ Public Class AdvancedTests
             app.Press(app.Form.btnWriteTenantUserData)
             Dim text As String = File.ReadAllText("TenantUserData_" & Date.Today.ToString("MMddyy") & ".txt")
             Assert.Contains("ACME", text)
-            Assert.Contains("Doe, Jane, pass1234, 101", text)
+            Assert.Contains("Doe, Jane, ********, 101", text)
+            Assert.DoesNotContain("pass1234", text)
         End Using
     End Sub
 
@@ -85,8 +106,9 @@ Public Class AdvancedTests
     End Sub
 
     ''' <summary>
-    ''' U8: the selected user's card, with the tenant and its weekly schedule, is written (the print
-    ''' that follows fails without a printer); with no user selected, the prompt.
+    ''' U8: the selected user's card, with the tenant and its weekly schedule (a block that runs
+    ''' past midnight ends at midnight and goes on the next day), is written (the print that follows
+    ''' fails without a printer); with no user selected, the prompt.
     ''' </summary>
     <Fact>
     Public Sub PrintUserCard()
@@ -96,12 +118,12 @@ Public Class AdvancedTests
             f.gridUsers.Row = 0
             app.Press(f.cmdPrintUserCard)
             Assert.Equal("Please select a user by clicking in the grid, or search by password or zone", app.LastShown())
-            app.Query("INSERT INTO tbl_Schedule_Segments (fPK, rSchedule, fStartHour, rScheduleState) VALUES ('12000000000000000002', '02E2CD757C654AF4AD1E', 18, '220F3B7965544F388BCD'), ('12000000000000000003', '02E2CD757C654AF4AD1E', 24, '2290897FF2B94B8795EB')")
+            app.Query("INSERT INTO tbl_Schedule_Segments (fPK, rSchedule, fStartHour, rScheduleState) VALUES ('12000000000000000002', '02E2CD757C654AF4AD1E', 18, '220F3B7965544F388BCD'), ('12000000000000000003', '02E2CD757C654AF4AD1E', 24, '2290897FF2B94B8795EB'), ('12000000000000000004', '02E2CD757C654AF4AD1E', 42, '220F3B7965544F388BCD'), ('12000000000000000005', '02E2CD757C654AF4AD1E', 50, '2290897FF2B94B8795EB')")
             app.ClickCell(f.gridUsers, 1, 0)
             app.Press(f.cmdPrintUserCard)
             Dim card As String = File.ReadAllText(Path.Combine(app.Folder, "C:/IxvoLor/UserCards/JaneDoe_HowTo.txt"))
             Assert.Contains("Jane Doe (Acme)", card)
-            Assert.Contains(" 6pm to 12 Midnight (on) Monday", card)
+            Assert.Contains(" 6pm to 12 Midnight (on) Monday, Tuesday" & vbCrLf & "12 Mdnt to  2am (on) Wednesday", card)
             Assert.Contains("jdoe", card)
             Assert.Contains("101", card)
         End Using

@@ -18,6 +18,10 @@ Friend Class FormHelper
     Public ReadOnly Shown As New List(Of String)
     Public Answer As DialogResult = DialogResult.Yes
     Public OpenResult As String
+    ''' <summary>
+    ''' The file Query reads: the default database unless a test opens another.
+    ''' </summary>
+    Public DatabaseFile As String
     Private ReadOnly Answerer As New Timer With {.Interval = 20}
     Private Shared ReadOnly Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
 
@@ -44,7 +48,8 @@ INSERT INTO rel_Users_to_Zones (rUser, rZone) VALUES ('14000000000000000001', '2
         Directory.CreateDirectory(Path.Combine(Folder, "C:/IxvoLor/UserCards"))
         Directory.CreateDirectory(Path.Combine(Folder, "c:/IxvoLor/UserCards/UserCards"))
         Directory.CreateDirectory(Path.Combine(Folder, "C:/IxvoLor/UserCards/UserCards"))
-        MakeDatabase(Path.Combine(Folder, "C:/IxvoLor/DB/IxvoLor.mdb"), extraSql)
+        DatabaseFile = Path.Combine(Folder, "C:/IxvoLor/DB/IxvoLor.mdb")
+        MakeDatabase(DatabaseFile, extraSql)
         Environment.CurrentDirectory = Folder
         AddHandler Answerer.Tick, AddressOf AnswerMessageBox
         Answerer.Start()
@@ -72,7 +77,7 @@ INSERT INTO rel_Users_to_Zones (rUser, rZone) VALUES ('14000000000000000001', '2
 
     Public Function Query(ByVal sql As String) As List(Of Object())
         Dim rows As New List(Of Object())
-        Using conn As New SqliteConnection("Data Source=" & Path.Combine(Folder, "C:/IxvoLor/DB/IxvoLor.mdb"))
+        Using conn As New SqliteConnection("Data Source=" & DatabaseFile)
             conn.Open()
             Using cmd As New SqliteCommand(sql, conn), reader As SqliteDataReader = cmd.ExecuteReader()
                 While reader.Read()

@@ -23,7 +23,13 @@ INSERT INTO tbl_Configuration (fText1, fInt1) VALUES ('Harbor Point Properties',
 INSERT INTO tbl_Tenant (fPK, fName, rMailingAddress, rBillingAddress, rBillingContact, rSite, rSchedule)
   VALUES ('15000000000000000001', 'Harbor Point Properties', '06000000000000000002', '06000000000000000002', '', '', '02E2CD757C654AF4AD1E');
 INSERT INTO tbl_User (fPK, fFirstName, fLastName, fFullName, fPassword, rTenant)
-  VALUES ('14000000000000000001', 'Ann', 'Lee', 'Ann Lee', 'harbor42', '15000000000000000001');
+  VALUES ('14000000000000000002', 'Bo', 'Ng', 'Bo Ng', NULL, '15000000000000000001'),
+         ('14000000000000000001', 'Ann', 'Lee', 'Ann Lee', 'harbor42', '15000000000000000001');
+INSERT INTO tbl_Activity_Audit (fPK, fCallConfirmedDate, fCallConfirmedTime)
+  VALUES ('50000000000000000001', '2016-03-01 00:00:00', '1899-12-30 18:05:00'), ('50000000000000000002', NULL, NULL);
+INSERT INTO tbl_Executed_Overrides (fPK, rZone, rActivity) VALUES
+  ('40000000000000000011', '20000000000000000002', '50000000000000000001'),
+  ('40000000000000000012', '20000000000000000002', '50000000000000000002');
 INSERT INTO tbl_Zone (fPK, fZoneNumber, fName, fOPCTagName, fDeviceAddress, fTimerInstance, rRate)
   VALUES ('20000000000000000001', 1, 'Lobby', 'ASI', 12, 1, '11E77790B16E431ABF1A'),
          ('20000000000000000002', 2, 'Gym', 'ASI', 12, 4, '11E77790B16E431ABF1A');

@@ -27,18 +27,21 @@ Public Class OPCTests
     End Sub
 
     ''' <summary>
-    ''' Z8: a lower point is written and read back; a point at or above the request is left as it is;
-    ''' a malformed item ID fails.
+    ''' Z8: a lower point is written and read back; a point at or above the request is left as it is,
+    ''' and the next request on the same connection still goes through; a malformed item ID fails.
     ''' </summary>
     <Fact>
     Public Sub OverrideRequest()
         Using app As New FormHelper(False)
             Dim points As Dictionary(Of String, Integer) = CType(GetType(OPCAutomation.OPCServerClass).GetField("Points", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), Dictionary(Of String, Integer))
-            Assert.True(New OPC().SendOverrideRequest_to_ControlSystem("ASI", 14, 2, 120, "TIM", "TimeRemaining"))
+            Dim proxy As New OPC()
+            Assert.True(proxy.SendOverrideRequest_to_ControlSystem("ASI", 14, 2, 120, "TIM", "TimeRemaining"))
             Assert.Equal(120, points("ASI.@14.TIM.TimeRemaining#2"))
-            Assert.True(New OPC().SendOverrideRequest_to_ControlSystem("ASI", 14, 2, 60, "TIM", "TimeRemaining"))
+            Assert.True(proxy.SendOverrideRequest_to_ControlSystem("ASI", 14, 2, 60, "TIM", "TimeRemaining"))
             Assert.Equal(120, points("ASI.@14.TIM.TimeRemaining#2"))
-            Assert.False(New OPC().SendOverrideRequest_to_ControlSystem("ASI", 14, 2, 60, "", "TimeRemaining"))
+            Assert.True(proxy.SendOverrideRequest_to_ControlSystem("ASI", 14, 2, 200, "TIM", "TimeRemaining"))
+            Assert.Equal(200, points("ASI.@14.TIM.TimeRemaining#2"))
+            Assert.False(proxy.SendOverrideRequest_to_ControlSystem("ASI", 14, 2, 60, "", "TimeRemaining"))
             Assert.Contains(app.Shown, Function(s) s.Contains("OPC_E_INVALIDITEMID"))
         End Using
     End Sub

@@ -13,7 +13,8 @@ Public Class OpenDatabaseTests
     End Sub
 
     ''' <summary>
-    ''' S3: a database older than 2.8f asks to upgrade; No loads nothing and answers "Prelim".
+    ''' S3: a database older than 2.8f asks to upgrade; No loads nothing and answers "Prelim". A newer
+    ''' one (2.10a) is not upgraded: the program says which version it found.
     ''' </summary>
     <Fact>
     Public Sub OlderDatabaseAsksToUpgrade()
@@ -25,6 +26,26 @@ Public Class OpenDatabaseTests
             Assert.Equal("Prelim", app.CallPrivate("openDatabase"))
             Assert.Contains(app.Shown, Function(s) s.Contains("Upgrade to current version"))
             Assert.Equal("", app.Form.gridTenants.TextMatrix(1, 0))
+            FormHelper.MakeDatabase(file & "2", "UPDATE tbl_Configuration SET fDatabaseVersion = '2.10a';")
+            app.Form.openFileDatabase.FileName = file & "2"
+            app.Shown.Clear()
+            Assert.Equal("Problem", app.CallPrivate("openDatabase"))
+            Assert.Equal({"This database is at version 2.10a - was expecting version = 2.8f"}, app.Shown)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' S3: when a step fails (here 2.5i, whose report table is already in the database), the
+    ''' version of the last finished step is kept, the user is told, and the data still loads.
+    ''' </summary>
+    <Fact>
+    Public Sub UpgradeStopsAtFailedStep()
+        Using app As New FormHelper(False, "UPDATE tbl_Configuration SET fDatabaseVersion = '2.5i'; CREATE TABLE tbl_Reports (fPK varchar(20));")
+            FormHelper.MakeDatabase(Path.Combine(app.Folder, "C:/IxvoLor/DB/Reports_Data.mdb"), "", "Reports_Data.sql")
+            Assert.Equal("Problem", app.CallPrivate("openDatabase"))
+            Assert.StartsWith("Upgrade was only partly successful. Database is currently at version : 2.5i", app.LastShown())
+            Assert.Equal("2.5i", app.Scalar("SELECT fDatabaseVersion FROM tbl_Configuration"))
+            Assert.Equal("Building Management", app.Form.gridTenants.TextMatrix(1, 0))
         End Using
     End Sub
 
@@ -57,22 +78,30 @@ INSERT INTO tbl_Executed_Overrides_OLD (fPK, rZone, fStartDate, fStartTime, fEnd
     End Sub
 
     ''' <summary>
-    ''' S3: a database from before the version stamp (1.0.5), upgraded on Yes, goes through every step
-    ''' to 2.8f with no message after the question, the report tables coming from Reports_Data.mdb.
+    ''' S3: a database from before the version stamp (1.0.5), picked outside the default folder and
+    ''' upgraded on Yes, goes through every step to 2.8f with no message after the question, the
+    ''' report tables coming from Reports_Data.mdb into that file; a confirmation without a date and
+    ''' a user without a password stay Null.
     ''' </summary>
     <Fact>
     Public Sub UpgradesFrom105()
         Using app As New FormHelper(False, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IxvoLor-1.0.5.sql")))
             FormHelper.MakeDatabase(Path.Combine(app.Folder, "C:/IxvoLor/DB/Reports_Data.mdb"), "", "Reports_Data.sql")
+            Dim picked As String = Path.Combine(app.Folder, "picked.mdb")
+            File.Move(app.DatabaseFile, picked)
+            app.DatabaseFile = picked
+            app.Form.openFileDatabase.FileName = picked
             Assert.Equal("OK", app.CallPrivate("openDatabase"))
             Assert.Equal({"The database structure is not current.  Upgrade to current version (2.8f) now?"}, app.Shown)
             Assert.Equal({"2.8f", "Harbor Point Properties"}, app.Query("SELECT fDatabaseVersion, fManagementCompany FROM tbl_Configuration")(0))
             Assert.Equal(4L, app.Scalar("SELECT fInstanceNumber FROM tbl_Zone WHERE fZoneNumber = 2"))
-            Dim user() As Object = Assert.Single(app.Query("SELECT fLogin, fPassword FROM tbl_User"))
+            Dim user() As Object = Assert.Single(app.Query("SELECT fLogin, fPassword FROM tbl_User WHERE fFirstName = 'Ann'"))
             Assert.Equal("ALee", user(0))
             Assert.Equal(1L, app.Scalar("SELECT COUNT(*) FROM tbl_User WHERE fLogin = 'alee'"))
             Assert.Equal("harbor42", New GetLicenseKey.IxvoLor_Licensing().decryptPassword(CStr(user(1))))
-            Assert.Equal({"40000000000000000001", "2016-03-01 18:00:00", "2 - Gym"}, Assert.Single(app.Query("SELECT fPK, eventstart, name FROM tbl_Executed_Overrides")))
+            Assert.Equal(DBNull.Value, app.Scalar("SELECT fPassword FROM tbl_User WHERE fFirstName = 'Bo'"))
+            Assert.Equal({"40000000000000000001", "2016-03-01 18:00:00", "2 - Gym"}, Assert.Single(app.Query("SELECT fPK, eventstart, name FROM tbl_Executed_Overrides WHERE rActivity IS NULL")))
+            Assert.Equal({"2016-03-01 00:00:00", "-"}, app.Query("SELECT COALESCE(fCallConfirmedDate, '-') FROM tbl_Executed_Overrides WHERE rActivity IS NOT NULL ORDER BY rActivity").Select(Function(r) r(0)).ToArray())
             app.ClickTab(2)
             Assert.Equal({"1", "2"}, {app.Form.gridZones.TextMatrix(1, 0), app.Form.gridZones.TextMatrix(2, 0)})
         End Using

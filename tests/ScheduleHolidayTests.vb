@@ -43,11 +43,12 @@ Public Class ScheduleHolidayTests
 
     ''' <summary>
     ''' H4, H5: a new schedule is added with one billable segment and shown; renaming refuses a blank
-    ''' name and writes a new one.
+    ''' name, writes a new one and keeps the renamed schedule chosen; a tenant's schedule names
+    ''' follow the rename of theirs alone.
     ''' </summary>
     <Fact>
     Public Sub CreateAndRenameSchedule()
-        Using app As New FormHelper()
+        Using app As New FormHelper(True, FormHelper.Sample & "INSERT INTO tbl_Schedule (fPK, fName, rCreator) VALUES ('02000000000000000009', 'Alpha', '');")
             Dim f As Main_Window = app.Form
             app.ClickTab(3)
             f.txtNewScheduleName.Text = "Weekend"
@@ -61,7 +62,13 @@ Public Class ScheduleHolidayTests
             f.txtEditScheduleName.Text = "Late"
             app.Press(f.cmdSaveScheduleName)
             Assert.Equal("Late", f.comboSchedules.Text)
-            Assert.Equal(New Object() {"Default", "Late"}.ToList(), app.Query("SELECT fName FROM tbl_Schedule ORDER BY fName").Select(Function(r) r(0)).ToList())
+            Assert.Equal(2, f.comboSchedules.SelectedIndex)
+            Assert.Equal(New Object() {"Alpha", "Default", "Late"}.ToList(), app.Query("SELECT fName FROM tbl_Schedule ORDER BY fName").Select(Function(r) r(0)).ToList())
+            f.comboSchedules.SelectedIndex = 0
+            app.Press(f.cmdEditScheduleName)
+            f.txtEditScheduleName.Text = "Basic"
+            app.Press(f.cmdSaveScheduleName)
+            Assert.Equal({"Alpha", "Basic"}, {f.getScheduleName("02000000000000000009"), f.getScheduleName("02E2CD757C654AF4AD1E")})
         End Using
     End Sub
 

@@ -148,11 +148,14 @@ Public Class TenantUserTests
             Dim r As Integer = FormHelper.Row(f.gridUsers, "Sam Lee")
             Assert.Equal("Yes", f.gridUsers.TextMatrix(r, 6))
             Assert.Equal("101", f.gridUsers.TextMatrix(r, 4))
+            Assert.Equal("sam12345", New GetLicenseKey.IxvoLor_Licensing().decryptPassword(CStr(app.Scalar("SELECT fPassword FROM tbl_User WHERE fLogin = 'slee'"))))
         End Using
     End Sub
 
     ''' <summary>
-    ''' U4: update writes the names, the encrypted password and the flags; another tenant is refused.
+    ''' U4: update writes the names, the login, the encrypted password without its outer spaces and
+    ''' the flags; another tenant is refused. With the phone interface the password can't change,
+    ''' while the rest can, again and again.
     ''' </summary>
     <Fact>
     Public Sub UpdateUser()
@@ -161,12 +164,26 @@ Public Class TenantUserTests
             app.ClickTab(1)
             app.ClickCell(f.gridUsers, 1, 0)
             f.txtFirstName.Text = "Janet"
-            f.txtPassword.Text = "newpass9"
+            f.txtPassword.Text = " newpass9 "
+            f.txtLogin.Text = "janed"
             f.chkboxAdministrator.Checked = True
             app.Press(f.cmdUpdateUser)
             Assert.Equal("Janet Doe", f.gridUsers.TextMatrix(1, 0))
             Assert.Equal("Yes", f.gridUsers.TextMatrix(1, 6))
-            Assert.Equal("newpass9", New GetLicenseKey.IxvoLor_Licensing().decryptPassword(CStr(app.Scalar("SELECT fPassword FROM tbl_User WHERE fPK = '14000000000000000001'"))))
+            Dim stored() As Object = app.Query("SELECT fPassword, fLogin FROM tbl_User WHERE fPK = '14000000000000000001'")(0)
+            Assert.Equal("newpass9", New GetLicenseKey.IxvoLor_Licensing().decryptPassword(CStr(stored(0))))
+            Assert.Equal("janed", stored(1))
+            app.SetField("bUsingPhoneInterface", True)
+            For Each name As String In {"Jan", "Jo"}
+                app.ClickCell(f.gridUsers, 1, 0)
+                f.txtFirstName.Text = name
+                app.Press(f.cmdUpdateUser)
+                Assert.Equal(name & " Doe", f.gridUsers.TextMatrix(1, 0))
+            Next
+            app.ClickCell(f.gridUsers, 1, 0)
+            f.txtPassword.Text = "other123"
+            app.Press(f.cmdUpdateUser)
+            Assert.StartsWith("Cannot change an existing user's password.", app.LastShown())
             app.ClickCell(f.gridUsers, 1, 0)
             f.comboUserTenant.SelectedIndex = f.comboUserTenant.FindStringExact("Building Management")
             app.Press(f.cmdUpdateUser)

@@ -11,7 +11,8 @@ Public Class ZoneRateTests
     End Sub
 
     ''' <summary>
-    ''' Z1, Z2: the zone list with its BACnet row tinted, and a click showing a zone.
+    ''' Z1, Z2: the zone list with its BACnet row tinted and no device type chosen, and a click
+    ''' showing a zone.
     ''' </summary>
     <Fact>
     Public Sub ListAndShowZone()
@@ -21,6 +22,7 @@ Public Class ZoneRateTests
             Dim r As Integer = FormHelper.Row(f.gridZones, "101")
             Assert.Equal({"101", "Lobby", "ASI", "12", "3", "TIM", "TimeRemaining", "Default", "0 $/hour", "Acme"}, Enumerable.Range(0, 10).Select(Function(c) f.gridZones.TextMatrix(r, c).Trim()).ToArray())
             Assert.Equal("n/a", f.gridZones.TextMatrix(FormHelper.Row(f.gridZones, "102"), 9).Trim())
+            Assert.Equal(0, f.BACDevType.SelectedIndex)
             app.ClickCell(f.gridZones, r, 0)
             Assert.Equal("101", f.mskinpZoneNumber.ClipText)
             Assert.Equal("12", f.mskinpOPCDeviceAddress.ClipText)
@@ -63,6 +65,9 @@ Public Class ZoneRateTests
             f.txtIPAddress.Text = "300.1.2"
             app.Press(f.cmdAddZone)
             Assert.StartsWith("The value (300.1.2) is not a valid IP address", app.LastShown())
+            f.txtIPAddress.Text = "10.0.0.300"
+            app.Press(f.cmdAddZone)
+            Assert.StartsWith("The value (10.0.0.300) is not a valid IP address", app.LastShown())
             f.txtIPAddress.Text = ""
             app.Press(f.cmdAddZone)
             Dim r As Integer = FormHelper.Row(f.gridZones, "200")
@@ -71,7 +76,8 @@ Public Class ZoneRateTests
     End Sub
 
     ''' <summary>
-    ''' Z4: update writes the fields; a BACnet zone takes larger device addresses than an ASI one.
+    ''' Z4: update writes the fields; a BACnet zone takes larger device addresses than an ASI one;
+    ''' an empty device address is asked for.
     ''' </summary>
     <Fact>
     Public Sub UpdateZone()
@@ -80,6 +86,9 @@ Public Class ZoneRateTests
             app.ClickTab(2)
             app.ClickCell(f.gridZones, FormHelper.Row(f.gridZones, "101"), 0)
             f.txtZoneName.Text = "Lobby East"
+            f.mskinpOPCDeviceAddress.CtlText = ""
+            app.Press(f.cmdUpdateZone)
+            Assert.Equal("Please provide a non-blank value for Device Address", app.LastShown())
             f.mskinpOPCDeviceAddress.CtlText = "70000"
             app.Press(f.cmdUpdateZone)
             Assert.Equal("Lobby", f.gridZones.TextMatrix(FormHelper.Row(f.gridZones, "101"), 1).Trim())

@@ -97,6 +97,7 @@ Partial Friend Class Main_Window
 			gridTenants.FillStyle = lfillstyle
 			
 		Catch ex As Exception
+			MsgBox(ex.Message)
 		Finally
 			gridTenants.Redraw = True
 		End Try
@@ -140,9 +141,8 @@ Partial Friend Class Main_Window
 		Dim sqlStr As String
 		Dim theRecordset As ADODB.Recordset
 		
-		' The INNER JOIN returns nothing when the address has no matching state row, and then the
-		' fields keep their previous text.
-		sqlStr = "SELECT * FROM tbl_Address INNER JOIN tbl_State_Province_Country " & " ON tbl_Address.rState_Province = tbl_State_Province_Country.fPK " & " WHERE tbl_Address.fPK = '" & Replace(AddressPK, "'", "''") & "'"
+		' The LEFT JOIN keeps an address with no matching state row; its country and state show empty.
+		sqlStr = "SELECT * FROM tbl_Address LEFT JOIN tbl_State_Province_Country " & " ON tbl_Address.rState_Province = tbl_State_Province_Country.fPK " & " WHERE tbl_Address.fPK = '" & Replace(AddressPK, "'", "''") & "'"
 		theRecordset = activeConn.Execute(sqlStr)
 		
 		If theRecordset.EOF = False Then
@@ -178,11 +178,11 @@ Partial Friend Class Main_Window
 				txtZipCode.Text = theRecordset.Fields.Item("fZip_PostalCode").Value
 			End If
 			
-			lblCountry.Text = theRecordset.Fields.Item("fCountryName").Value
+			lblCountry.Text = theRecordset.Fields.Item("fCountryName").Value & ""
 			
 			' If no state code matches, FindComboIndex returns -1 and the combo shows no
 			' selection.
-			comboState.SelectedIndex = FindComboIndex(comboState, theRecordset.Fields.Item("fStateCode2").Value)
+			comboState.SelectedIndex = FindComboIndex(comboState, theRecordset.Fields.Item("fStateCode2").Value & "")
 			
 		End If
 		

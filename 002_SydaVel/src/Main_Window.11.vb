@@ -271,7 +271,7 @@ Partial Friend Class Main_Window
 
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         Finally
 
             gridZones.Redraw = True
@@ -279,7 +279,8 @@ Partial Friend Class Main_Window
 
             If gridZones.Rows > 0 Then
 
-                gridZones.Row = 0
+                ' The zone asked for stays the current row; otherwise the header is.
+                gridZones.Row = If(iSelectedRow > -1, iSelectedRow, 0)
 
             End If
 

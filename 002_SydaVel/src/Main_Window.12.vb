@@ -39,6 +39,12 @@ Partial Friend Class Main_Window
         Catch ex As Exception
             MsgBox(ex.Message.ToString & vbCrLf & vbCrLf & If(ex.InnerException Is Nothing, "", ex.InnerException.ToString) & vbCrLf & vbCrLf &
                    ex.StackTrace.ToString)
+        Finally
+            Cursor.Current = System.Windows.Forms.Cursors.Default
+            Try
+                thisRecordset.Close()
+            Catch
+            End Try
         End Try
 
     End Sub
@@ -66,9 +72,9 @@ Partial Friend Class Main_Window
 
             'execute an SQL statement on that active connection
             sSQL = "SELECT tbl_Configuration.*, tbl_Address.*, tbl_State_Province_Country.* " &
-                   "FROM (tbl_Configuration INNER JOIN tbl_Address " &
+                   "FROM (tbl_Configuration LEFT JOIN tbl_Address " &
                    " ON tbl_Configuration.rManagementCompanyAddress = tbl_Address.fPK) " &
-                   " INNER JOIN tbl_State_Province_Country ON tbl_Address.rState_Province = " &
+                   " LEFT JOIN tbl_State_Province_Country ON tbl_Address.rState_Province = " &
                    " tbl_State_Province_Country.fPK "
 
             setup_rs = activeConn.Execute(sSQL)
@@ -311,6 +317,7 @@ Partial Friend Class Main_Window
             End While
 
         End If
+        setup_rs.Close()
     End Sub
     Private Sub ClearCollection(ByRef aColl As Collection)
         ' VB Collection indexes start at 1, so removing item 1 repeatedly empties it from the
@@ -370,10 +377,10 @@ Partial Friend Class Main_Window
                 thisCount = thisCount + 1
 
             End While
-            ' This drops the spare rows left at the bottom. If there are no rates, the row count
-            ' is left as it was.
-            gridRates.Rows = thisCount
         End If
+        setup_rs.Close()
+        ' This drops the spare rows left at the bottom, and every old row when there are no rates.
+        gridRates.Rows = thisCount
         ' The grid size is fixed after filling, no matter how many rows were added.
         gridRates.Size = New System.Drawing.Size(600, 240)
         Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -419,6 +426,7 @@ Partial Friend Class Main_Window
             End While
 
         End If
+        setup_rs.Close()
     End Sub
 
     Public Sub ShowZoneRate(ByRef thisRatePK As String)
@@ -485,6 +493,7 @@ Partial Friend Class Main_Window
 
 
         End If
+        setup_rs.Close()
 
 
         'control types (vol/money  based)
@@ -508,6 +517,7 @@ Partial Friend Class Main_Window
             End While
 
         End If
+        setup_rs.Close()
     End Sub
 
 

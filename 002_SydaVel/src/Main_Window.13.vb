@@ -401,9 +401,10 @@ Partial Friend Class Main_Window
             iScheduleIndex = 1
             While rsSchedules.EOF = False
                 comboSchedules.Items.Add(rsSchedules.Fields("fName").Value)
-                If comboSchedules.Text = sNewText Then
+                If rsSchedules.Fields("fPK").Value = comboSchedules.Tag Then
                     iIndexToSet = comboSchedules.Items.Count() - 1
-                    TenantScheduleNames(iIndexToSet + 1) = sNewText
+                    ' The tenant schedule names are in name order, so the slot is found by key.
+                    If getTenantScheduleIndex(comboSchedules.Tag) > 0 Then TenantScheduleNames(getTenantScheduleIndex(comboSchedules.Tag)) = sNewText
                 End If
                 SchedulePKs(iScheduleIndex) = rsSchedules.Fields("fPK").Value
                 rsSchedules.MoveNext()

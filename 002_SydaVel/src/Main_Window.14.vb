@@ -24,6 +24,7 @@ Partial Friend Class Main_Window
         rsUserID = activeConn.Execute("SELECT fPK FROM tbl_Zone WHERE fZoneNumber = " & lZoneNum)
         If rsUserID.EOF Then
             MessageBox.Show("Could not find zone number " & lZoneNum)
+            rsUserID.Close()
             Exit Sub
         End If
 
@@ -36,6 +37,7 @@ Partial Friend Class Main_Window
         rsUserID = activeConn.Execute("SELECT rUser FROM rel_Users_to_Zones INNER JOIN tbl_User ON rel_Users_to_Zones.rUser = tbl_User.fPK WHERE rZone = '" & zonePK & "' ORDER BY fLastName")
         If rsUserID.EOF Then
             MessageBox.Show("No users have access to override zone number " & lZoneNum)
+            rsUserID.Close()
             Exit Sub
         End If
 
@@ -234,6 +236,7 @@ Partial Friend Class Main_Window
                     rsUser.MoveNext()
 
                 Loop Until rsUser.EOF
+                rsUser.Close()
 
                 MsgBox("User cards written to folder " & sFolderPath & "\UserCards\")
             End If
@@ -269,8 +272,8 @@ Partial Friend Class Main_Window
         Dim minMins As Integer
         Dim ManagementStateCode As String = ""
         ' This local shadows the field of the same name. The DELETE below reaches the field
-        ' through Me. The new key goes only into this local and the configuration row, so the
-        ' field keeps the key it held before this save.
+        ' through Me. The new key goes into this local, the configuration row and the field, so
+        ' the next save deletes this save's address.
         Dim ManagementAddressPK As String = ""
         Dim SQLcmd As String
         Dim strMasterTenantPK As String = ""
@@ -297,9 +300,19 @@ Partial Friend Class Main_Window
             ManagementAddressPK = CreatePrimaryKey("06")
             ManagementStateCode = StatePKs(cboManagementState.SelectedIndex)
             SQLcmd = "INSERT INTO tbl_Address(fPK, fStreet, fStreet2, fStreet3, fCity, rState_Province, fZip_PostalCode, fDescription, fCountryOther)" & _
-                "VALUES ('" & ManagementAddressPK & "', '" & SQL_Encode(txtManagementAddress1.Text) & "','" & SQL_Encode(txtManagementAddress2.Text) & "','" & SQL_Encode(txtManagementAddress3.Text) & "','" & SQL_Encode(txtManagementCity.Text) & "','" & ManagementStateCode & "','" & SQL_Encode(txtManagementZipCode.Text) & " ', 'Mailing Address', '" & Replace(txtManagementCountry.Text, "'", "''") & "')"
+                "VALUES ('" & ManagementAddressPK & "', '" & SQL_Encode(txtManagementAddress1.Text) & "','" & SQL_Encode(txtManagementAddress2.Text) & "','" & SQL_Encode(txtManagementAddress3.Text) & "','" & SQL_Encode(txtManagementCity.Text) & "','" & ManagementStateCode & "','" & SQL_Encode(txtManagementZipCode.Text) & "', 'Mailing Address', '" & Replace(txtManagementCountry.Text, "'", "''") & "')"
 
             activeConn.Execute(SQLcmd)
+            Me.ManagementAddressPK = ManagementAddressPK
+            ' The phone settings have no controls here, so the stored values are written back.
+            Dim rsPhone As ADODB.Recordset = activeConn.Execute("SELECT fAccessPhoneNumber, fMaxCallLengthIntervals, fMaxRetryLimit, fInputTimeoutIntervals FROM tbl_Configuration")
+            If Not rsPhone.EOF Then
+                strAccessPhone = Replace(rsPhone.Fields("fAccessPhoneNumber").Value & "", "'", "''")
+                intMaxCallLengthIntervals = Val(rsPhone.Fields("fMaxCallLengthIntervals").Value & "")
+                intMaxRetries = Val(rsPhone.Fields("fMaxRetryLimit").Value & "")
+                intInputTimeOutIntervals = Val(rsPhone.Fields("fInputTimeoutIntervals").Value & "")
+            End If
+            rsPhone.Close()
             'Session timeout
             Dim sessionTimeoutValue As Integer = 5
             Try
@@ -470,13 +483,13 @@ Partial Friend Class Main_Window
             End Try
 
             If thisAttribute = NO_ATTRIBUTE Then
-                comboAttribute.SelectedIndex = 0
+                BACDevType.SelectedIndex = 0
             Else
-                comboAttribute.SelectedItem = thisAttribute
+                BACDevType.SelectedItem = thisAttribute
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub

@@ -153,9 +153,11 @@ Partial Friend Class Main_Window
                 Dim bFound As Boolean = False
                 For i = 1 To 8 'there are sometimes 8 entries from grid
                     bFound = False
+                    sTempScheduleState = BILLABLE_SYMBOL
                     For j = 1 To 24 'check every hour
-                        ' The state carries over from the previous day's last hour and is not
-                        ' reset per day. A change away from billable records a start and a change
+                        ' Each day starts billable, so a block that runs through the last hour
+                        ' keeps end -1 (midnight) and the next day's blocks pair in their own
+                        ' day. A change away from billable records a start and a change
                         ' back records an end, both as grid column numbers: columns 8 to 18
                         ' non-billable on an otherwise billable day give startTime1 = 8 and
                         ' endTime1 = 19.
@@ -423,7 +425,7 @@ Partial Friend Class Main_Window
             'insert replacement symbols
             Dim sTemp As String
             sTemp = sIntroText ' manipulate the original, not the defaults
-            sTemp = sTemp.Replace("{user}", Utility.SQL_Encode(rsData.Fields("fFullName").Value.ToString))
+            sTemp = sTemp.Replace("{user}", rsData.Fields("fFullName").Value.ToString)
             sTemp = sTemp.Replace("{tenant}", sTenantName)
             sTemp = sTemp.Replace("{m_email}", ManagementEmail)
             ' Ten characters are split 3-3-4, so "0123456789" prints as "(012) 345-6789"; any
@@ -519,7 +521,7 @@ Partial Friend Class Main_Window
                         file.WriteLine(sTemp)
                     End If
 
-                    file.WriteLine(rsData.Fields("fLastName").Value & ", " & rsData.Fields("fFirstName").Value & ", " & rsData.Fields("fPassword").Value & ", " & sUserZones & ", " & sUserPhone)
+                    file.WriteLine(rsData.Fields("fLastName").Value & ", " & rsData.Fields("fFirstName").Value & ", ********, " & sUserZones & ", " & sUserPhone)
 
                     rsData.MoveNext()
                     nAge += 1
@@ -674,14 +676,18 @@ Partial Friend Class Main_Window
         Dim currVerDigit As String = ""
         Dim bRet As Boolean = False
 
+        ' Each run of digits is padded to five places first, so a number compares by its value.
+        thisDBversion = System.Text.RegularExpressions.Regex.Replace(thisDBversion, "\d+", Function(m) m.Value.PadLeft(5, "0"c))
+        theCurrentVersion = System.Text.RegularExpressions.Regex.Replace(theCurrentVersion, "\d+", Function(m) m.Value.PadLeft(5, "0"c))
+
         ' Equal version strings are never older.
         If thisDBversion = theCurrentVersion Then
             bRet = False
         Else
 
             ' Characters are compared one at a time and the first difference decides, so "1.2.3"
-            ' against "1.3.0" is True. Multi-digit parts compare by their first character, so
-            ' "1.10" against "1.9" is True. A shorter DB version that matches so far counts as
+            ' against "1.3.0" is True. With the padding, "1.10" against "1.9" is False, and "2.7k"
+            ' against "2.8f" is True. A shorter DB version that matches so far counts as
             ' older ("1.2" against "1.2.1"). A longer one that matches through the current
             ' version's length returns False ("1.2.10" against "1.2.1").
             For i = 0 To theCurrentVersion.Length - 1
@@ -798,12 +804,14 @@ Partial Friend Class Main_Window
         Dim n As Integer
         Dim iStartPos As Integer = 0
 
-        For i = 0 To 2
-            n = thisAddress.IndexOf(".", iStartPos)
+        ' Four parts, the last one running to the end, each a number from 0 to 255.
+        For i = 0 To 3
+            n = If(i < 3, thisAddress.IndexOf(".", iStartPos), thisAddress.Length)
             If n > iStartPos Then
                 sSubString = thisAddress.Substring(iStartPos, n - iStartPos)
                 Try
                     Dim iOctet As Integer = CInt(sSubString)
+                    If iOctet < 0 Or iOctet > 255 Then Return bRet
 
                 Catch ex As Exception
                     Return bRet

@@ -55,6 +55,7 @@ Partial Friend Class Main_Window
 	Private LocalURL As String = " "
 	Private bUsingPhoneInterface As Boolean = False
 	Private bUsingWebInterface As Boolean = False
+	Private ShownUserPassword As String = "" 'the password ShowUser read for the selected user
     Private DESModule As New GetLicenseKey.IxvoLor_Licensing
 
 #Region "Windows Form Designer generated code "

@@ -170,6 +170,7 @@ Partial Friend Class Main_Window
 			rs.MoveFirst()
 			If Not rs.EOF Then
 				MsgBox("Duplicate name not allowed")
+				rs.Close()
 				GoTo cmdAddRate_Click_EXIT
 			End If
 		End If
@@ -220,7 +221,7 @@ cmdAddRate_Click_EXIT:
 		
 		'Create the Mailing address
 		sAddressPK = Utility.CreatePrimaryKey("06")
-		sSQL = "INSERT INTO tbl_Address(fPK, fStreet, fStreet2, fStreet3, fCity, " & "rState_Province, fZip_PostalCode, fDescription)" & "VALUES ('" & sAddressPK & "', '" & Utility.SQL_Encode(txtStreet1.Text) & "','" & Utility.SQL_Encode(txtStreet2.Text) & "','" & Utility.SQL_Encode(txtStreet3.Text) & "', '" & Utility.SQL_Encode(txtCity.Text) & "','" & sStatePK & "','" & Utility.SQL_Encode(txtZipCode.Text) & " ', '" & "Mailing Address" & "')"
+		sSQL = "INSERT INTO tbl_Address(fPK, fStreet, fStreet2, fStreet3, fCity, " & "rState_Province, fZip_PostalCode, fDescription)" & "VALUES ('" & sAddressPK & "', '" & Utility.SQL_Encode(txtStreet1.Text) & "','" & Utility.SQL_Encode(txtStreet2.Text) & "','" & Utility.SQL_Encode(txtStreet3.Text) & "', '" & Utility.SQL_Encode(txtCity.Text) & "','" & sStatePK & "','" & Utility.SQL_Encode(txtZipCode.Text) & "', '" & "Mailing Address" & "')"
 		activeConn.Execute(sSQL)
 		
 		sTenantPK = Utility.CreatePrimaryKey("15")
@@ -349,7 +350,7 @@ cmdAddTenant_Click_EXIT:
 			sPhoneNumber = Utility.SQL_Encode(Trim(txtPhoneNumber.Text))
 			
 			iError = 1 ' mark SQL as executed
-			sSQL = "INSERT INTO tbl_User(fPK, fFirstName, fLastName, fFullName, fPassword, " & "rTenant,  fLogin, fPhoneNumber, fAccountAdministrator, fSuperUser) " & "VALUES ('" & sUserPK & "','" & Utility.SQL_Encode(txtFirstName.Text) & "','" & Utility.SQL_Encode(txtLastName.Text) & "','" & Utility.SQL_Encode(txtFirstName.Text) & " " & Utility.SQL_Encode(txtLastName.Text) & "','" & Utility.SQL_Encode(sAccessCode) & "', '" & sTenantPK & "', '" & sLogin & "', '" & sPhoneNumber & "'," & iAdmin & "," & iSU & ")"
+			sSQL = "INSERT INTO tbl_User(fPK, fFirstName, fLastName, fFullName, fPassword, " & "rTenant,  fLogin, fPhoneNumber, fAccountAdministrator, fSuperUser) " & "VALUES ('" & sUserPK & "','" & Utility.SQL_Encode(txtFirstName.Text) & "','" & Utility.SQL_Encode(txtLastName.Text) & "','" & Utility.SQL_Encode(txtFirstName.Text) & " " & Utility.SQL_Encode(txtLastName.Text) & "','" & Utility.SQL_Encode(DESModule.encryptPassword(sAccessCode)) & "', '" & sTenantPK & "', '" & sLogin & "', '" & sPhoneNumber & "'," & iAdmin & "," & iSU & ")"
 
             rs = activeConn.Execute(sSQL)
 			
@@ -470,6 +471,7 @@ cmdAddTenant_Click_EXIT:
                 rs.Close()
                 Exit Sub
             End If
+            rs.Close()
 			
 
             
@@ -602,7 +604,7 @@ cmdAddTenant_Click_EXIT:
 				comboTenantContact.SelectedIndex = -1
 				lvZones.Items.Clear()
 			Else
-				GoTo cmdDeleteTenant_Click_EXIT
+				Exit Sub 'the user said No
 			End If
 		Else
 			GoTo cmdDeleteTenant_Click_EXIT

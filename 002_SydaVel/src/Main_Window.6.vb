@@ -49,6 +49,8 @@ Partial Friend Class Main_Window
         Catch exc As System.Runtime.InteropServices.COMException
             If exc.ErrorCode = &H80040E10 Then 'there is no field fDatabaseVersion - so this is a new build
                 dbStructureOK = False
+            Else
+                invalidDB = True
             End If
         Catch exc As Exception
             invalidDB = True
@@ -163,11 +165,15 @@ Partial Friend Class Main_Window
                     activeConn.Execute("ALTER TABLE tbl_Executed_Overrides ADD fCallConfirmedDate DateTime, fCallConfirmedTime DateTime")
                     While Not recs.EOF
                         ' Each audit row's confirmation date and time go to every executed
-                        ' override whose rActivity equals that audit row's fPK. The values are
-                        ' concatenated into Jet #...# literals, and quotes in fPK are doubled.
-                        activeConn.Execute("UPDATE tbl_Executed_Overrides SET fCallConfirmedTime = #" _
-                                           & recs.Fields("fCallConfirmedTime").Value & "#, fCallConfirmedDate = #" & recs.Fields("fCallConfirmedDate").Value _
-                                           & "# WHERE rActivity = '" & Replace(recs.Fields("fPK").Value & "", "'", "''") & "'")
+                        ' override whose rActivity equals that audit row's fPK. They go in as
+                        ' parameters, so a Null stays Null and no date is read in the locale.
+                        Dim cmdConfirmed As New ADODB.Command
+                        cmdConfirmed.ActiveConnection = activeConn
+                        cmdConfirmed.CommandText = "UPDATE tbl_Executed_Overrides SET fCallConfirmedTime = ?, fCallConfirmedDate = ? WHERE rActivity = ?"
+                        cmdConfirmed.Parameters.Append(cmdConfirmed.CreateParameter("Time", ADODB.DataTypeEnum.adDate, ADODB.ParameterDirectionEnum.adParamInput, 8, recs.Fields("fCallConfirmedTime").Value))
+                        cmdConfirmed.Parameters.Append(cmdConfirmed.CreateParameter("Date", ADODB.DataTypeEnum.adDate, ADODB.ParameterDirectionEnum.adParamInput, 8, recs.Fields("fCallConfirmedDate").Value))
+                        cmdConfirmed.Parameters.Append(cmdConfirmed.CreateParameter("Activity", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 20, recs.Fields("fPK").Value))
+                        cmdConfirmed.Execute()
                         recs.MoveNext()
                     End While
                     recs.Close()
@@ -357,28 +363,31 @@ Partial Friend Class Main_Window
                     activeConn.Close()
 
                     Dim ZD_reports As New Connection
-                    ZD_reports.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=C:\IxvoLor\DB\Reports_Data.mdb;Jet OLEDB:Engine Type=5;")
+                    Try
+                        ZD_reports.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=C:\IxvoLor\DB\Reports_Data.mdb;Jet OLEDB:Engine Type=5;")
 
-                    ' SELECT ... INTO creates the target table in the named database and copies
-                    ' every row. It fails if a table of that name already exists there.
-                    ' Reports_Data.mdb must exist at this path. The report rows inserted at 2.6a
-                    ' and later go into the tables created here.
-                    ZD_reports.Execute("SELECT * INTO tbl_Report_ColumnFormat " _
-                   & "IN 'c:\IxvoLor\DB\IxvoLor.mdb' FROM tbl_Report_ColumnFormat")
-                    ZD_reports.Execute("SELECT * INTO tbl_Report_Columns " _
-                                       & "IN 'c:\IxvoLor\DB\IxvoLor.mdb' FROM tbl_Report_Columns")
-                    ZD_reports.Execute("SELECT * INTO tbl_Report_SortBy " _
-                                       & "IN 'c:\IxvoLor\DB\IxvoLor.mdb' FROM tbl_Report_SortBy")
-                    ZD_reports.Execute("SELECT * INTO tbl_Report_SQL " _
-                                       & "IN 'c:\IxvoLor\DB\IxvoLor.mdb' FROM tbl_Report_SQL")
-                    ZD_reports.Execute("SELECT * INTO tbl_Reports " _
-                                       & "IN 'c:\IxvoLor\DB\IxvoLor.mdb' FROM tbl_Reports")
+                        ' SELECT ... INTO creates the target table in the named database and copies
+                        ' every row. It fails if a table of that name already exists there.
+                        ' Reports_Data.mdb must exist at this path. The report rows inserted at 2.6a
+                        ' and later go into the tables created here.
+                        ZD_reports.Execute("SELECT * INTO tbl_Report_ColumnFormat " _
+                       & "IN '" & ASI_DB_File & "' FROM tbl_Report_ColumnFormat")
+                        ZD_reports.Execute("SELECT * INTO tbl_Report_Columns " _
+                                           & "IN '" & ASI_DB_File & "' FROM tbl_Report_Columns")
+                        ZD_reports.Execute("SELECT * INTO tbl_Report_SortBy " _
+                                           & "IN '" & ASI_DB_File & "' FROM tbl_Report_SortBy")
+                        ZD_reports.Execute("SELECT * INTO tbl_Report_SQL " _
+                                           & "IN '" & ASI_DB_File & "' FROM tbl_Report_SQL")
+                        ZD_reports.Execute("SELECT * INTO tbl_Reports " _
+                                           & "IN '" & ASI_DB_File & "' FROM tbl_Reports")
 
-
-                    ZD_reports.Close()
-
-                    activeConn = New Connection
-                    activeConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ASI_DB_File & ";Jet OLEDB:Engine Type=5;")
+                    Finally
+                        ' The main connection is reopened also when a copy failed, so the version
+                        ' stamp below can be written, and then the reports connection is closed.
+                        activeConn = New Connection
+                        activeConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ASI_DB_File & ";Jet OLEDB:Engine Type=5;")
+                        ZD_reports.Close()
+                    End Try
                     DBversionNumber = "2.6a"
                 End If
                 If DBversionNumber = "2.6a" Then
@@ -660,15 +669,21 @@ Partial Friend Class Main_Window
                             userRecs.MoveFirst()
                             Dim newPassword As String = ""
                             While True
-                                newPassword = SQL_Encode(zd_licensing.encryptPassword(userRecs.Fields("fPassword").Value))
-                                ReDim Preserve updateSQL(updateCtr)
-                                updateSQL(updateCtr) = "UPDATE tbl_User SET fPassword = '" & newPassword & "' WHERE fPK = '" & Replace(userRecs.Fields("fPK").Value & "", "'", "''") & "' "
-                                updateCtr = updateCtr + 1
+                                ' A user with no password keeps it Null.
+                                If Not IsDBNull(userRecs.Fields("fPassword").Value) Then
+                                    newPassword = SQL_Encode(zd_licensing.encryptPassword(userRecs.Fields("fPassword").Value))
+                                    ReDim Preserve updateSQL(updateCtr)
+                                    updateSQL(updateCtr) = "UPDATE tbl_User SET fPassword = '" & newPassword & "' WHERE fPK = '" & Replace(userRecs.Fields("fPK").Value & "", "'", "''") & "' "
+                                    updateCtr = updateCtr + 1
+                                End If
                                 userRecs.MoveNext()
                                 If userRecs.EOF Then Exit While
                             End While
                         End If
                     Catch exp As Exception
+                        ' A failure ends the upgrade at 2.8, so no password is left unencrypted
+                        ' behind a later version stamp.
+                        Throw
                     Finally
                         If userRecs IsNot Nothing Then
                             userRecs.Close()

@@ -62,6 +62,7 @@ Partial Friend Class Main_Window
 			
 			fileToPrint.Close()
 		Catch ex As Exception
+			MsgBox(ex.Message)
 		Finally
 			' Each close has its own Try because closing a recordset that is already closed
 			' throws, and any of the three may still be Nothing. One failure must not skip the
@@ -264,7 +265,7 @@ GetOutTaDodge:
 			
 			'Make sure the password has not been changed (changing the password is not allowed after an insert due to the need to be uniquely entered)
 			If bUsingPhoneInterface Then
-				If Trim(txtPassword.Text) <> Trim(gridUsers.TextMatrix(iRow, 3)) Then 'password shows on column 3 of grid
+				If Trim(txtPassword.Text) <> Trim(ShownUserPassword) Then 'the grid shows the password masked, so compare with the one read when the user was shown
 					MsgBox("Cannot change an existing user's password.  " & "To change password first delete existing user and " & "then add user with new code.")
 					Exit Sub
 				End If
@@ -327,7 +328,7 @@ GetOutTaDodge:
 			
 			'First Update the user table
 			
-			sQuery = "UPDATE tbl_User " & "SET fFirstName = '" & SQL_Encode(txtFirstName.Text) & "', " & "fLastName = '" & SQL_Encode(txtLastName.Text) & "', " & "fFullName = '" & SQL_Encode(txtFirstName.Text) & " " & SQL_Encode(txtLastName.Text) & "', " & "fPassword = '" & SQL_Encode(DESModule.encryptPassword(txtPassword.Text)) & "', " & "fPhoneNumber = '" & strPhoneNumber & "', " & "fAccountAdministrator = " & iAdministrator & ", " & "fSuperUser = " & iSuperUser & " " & "WHERE fPK = '" & strUserPK & "'"
+			sQuery = "UPDATE tbl_User " & "SET fFirstName = '" & SQL_Encode(txtFirstName.Text) & "', " & "fLastName = '" & SQL_Encode(txtLastName.Text) & "', " & "fFullName = '" & SQL_Encode(txtFirstName.Text) & " " & SQL_Encode(txtLastName.Text) & "', " & "fLogin = '" & SQL_Encode(strLogin) & "', " & "fPassword = '" & SQL_Encode(DESModule.encryptPassword(strPassword)) & "', " & "fPhoneNumber = '" & strPhoneNumber & "', " & "fAccountAdministrator = " & iAdministrator & ", " & "fSuperUser = " & iSuperUser & " " & "WHERE fPK = '" & strUserPK & "'"
 			
 			
 			
@@ -390,7 +391,9 @@ GetOutTaDodge:
 			sZoneName = SQL_Encode(txtZoneName.Text)
 			sTenantPK = SQL_Encode(lblZoneTenantName.Text)
 			sOPCDeviceAddress = SQL_Encode(mskinpOPCDeviceAddress.ClipText)
-			lngDeviceAddress = CLng(sOPCDeviceAddress)
+			If IsBlankMaskedEdit(mskinpOPCDeviceAddress, "Device Address") Then Exit Sub
+			' Val reads the digits a partly filled mask holds, where CLng would throw.
+			lngDeviceAddress = Val(sOPCDeviceAddress)
 			'valid device address is between 0 and 65536
 			If isBACnet.Checked Then
 				If lngDeviceAddress < 0 Or lngDeviceAddress > 4194303 Then
@@ -415,6 +418,7 @@ GetOutTaDodge:
 			sOPCTagName = SQL_Encode(txtOPCTagName.Text)
 			sObjectCode = SQL_Encode(comboObjectType.Text)
 			sAttribute = SQL_Encode(comboAttribute.Text)
+			If isBACnet.Checked Then sOPCTagName = "" : sObjectCode = "" : sAttribute = "" 'a BACnet zone keeps no OPC tag, type or attribute
 			Dim strIPAddress As String = SQL_Encode(txtIPAddress.Text)
 			
 			sQuery = "UPDATE tbl_Zone " & "SET fName = '" & sZoneName & "', " & "fDeviceAddress = '" & sOPCDeviceAddress & "', " & "fInstanceNumber = '" & sZoneInstanceNumber & "', " & "fOPCTagName = '" & sOPCTagName & "', " & "rRate = '" & RateComboPKs(comboRate.SelectedIndex + 1) & "',  " & "fZoneNumber = '" & sZoneNumber & "', " & "fObjectCode = '" & sObjectCode & "', " & "fAttribute = '" & sAttribute & "' , " & "fEtherlink_Address = '" & strIPAddress & "' , " & "fBACnet = '" & If(isBACnet.Checked, -1, 0) & "' , " & "fBACnetDeviceCode = '" & BACDevType.SelectedIndex & "' " & "WHERE fPK = '" & sZonePK & "'"
@@ -428,9 +432,8 @@ GetOutTaDodge:
 					' The flag is cleared in Finally so an error cannot leave clicks suppressed.
 					SkipClickEvent = True 'stops the click event from automatically being fired
 					If isBACnet.Checked Then
-						' These controls are cleared only after the UPDATE has run. The database
-						' keeps what was typed, while the grid columns filled below from the same
-						' controls show blanks for BACnet zones.
+						' The UPDATE above wrote these as blank; the grid columns filled below from
+						' the same controls show blanks for BACnet zones too.
 						txtOPCTagName.Text = "" 'clear out OPC tag name 
 						comboAttribute.SelectedIndex = -1 'clear out Attribute (OSI PI specific)
 						comboObjectType.SelectedIndex = -1 'clear out Object Type (OSI PI specific)

@@ -503,7 +503,7 @@ Partial Friend Class Main_Window
             ' The fill style is put back so later single-cell edits colour only one cell.
             gridUsers.FillStyle = GridColors
         Catch ex As Exception
-            'do nothing; empty grid
+            MsgBox(ex.Message)
         Finally
             gridUsers.Redraw = True
             SkipClickEvent = False
@@ -562,8 +562,8 @@ Partial Friend Class Main_Window
             Else
                 LocalURL = rs.Fields("fLocalURL").Value
             End If
-            rs.Close()
         End If
+        rs.Close()
         gbShowingExistingUser = False
 
         ' The header is added while there are no fixed rows, and row 0 is made fixed again at the

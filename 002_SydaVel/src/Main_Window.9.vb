@@ -115,6 +115,7 @@ Partial Friend Class Main_Window
 				End If
 				'UPGRADE_WARNING: Couldn't resolve default property of object szPW. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 				txtPassword.Text = szPW
+				ShownUserPassword = szPW
 				'redone 2009.12.30
 				ShowZonesForTenant(rUsers.Fields("rTenant").Value, listTenantZones, False)
 				ShowZonesForUser(rUsers.Fields("fPK").Value)
@@ -133,12 +134,13 @@ Partial Friend Class Main_Window
 			rUsers.Close()
 			rUsers = Nothing
 		Catch ex As Exception
+			MsgBox(ex.Message)
 		Finally
 			Cursor.Current = System.Windows.Forms.Cursors.Default
 		End Try
     End Sub
 	
-	Public Sub ShowSelectedTenant_byPK(ByVal thisTenantPK As String, ByRef thisComboBox As ComboBox)
+	Public Sub ShowSelectedTenant_byPK(ByVal thisTenantPK As Object, ByRef thisComboBox As ComboBox)
 		Dim beenThere As Integer
 		
 		'UPGRADE_WARNING: Use of Null/IsNull() detected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="2EED02CB-5C0E-4DC1-AE94-4FAA3A30F51A"'
@@ -200,8 +202,8 @@ Partial Friend Class Main_Window
 	
 	Public Function AccessCode_isUnique(ByVal sCode As String, ByVal UserPK As String) As Boolean
 		Dim rCodes As ADODB.Recordset 'named var to avoid name conflict in module levels
-		rCodes = activeConn.Execute("SELECT fPK FROM tbl_User WHERE fPassword = '" & EscapeSqlText(sCode) & "' AND fPK <> '" & EscapeSqlText(UserPK) & "'")
-		AccessCode_isUnique = rCodes.EOF 'there are no existing fPasswords that match sCode excluding THIS UserPK
+		rCodes = activeConn.Execute("SELECT fPK FROM tbl_User WHERE fPassword = '" & EscapeSqlText(DESModule.encryptPassword(sCode)) & "' AND fPK <> '" & EscapeSqlText(UserPK) & "'")
+		AccessCode_isUnique = rCodes.EOF 'there are no existing fPasswords that match sCode (stored encrypted) excluding THIS UserPK
 		rCodes.Close()
 		rCodes = Nothing
 	End Function

@@ -168,6 +168,9 @@ Public Class OPC
         Finally
 
             Try
+                ' The group goes on every way out, also the early return above and an error, so
+                ' the next request can add it again under the same name.
+                If Server IsNot Nothing Then CType(Server, OPCAutomation.IOPCAutoServer).OPCGroups.RemoveAll()
             Catch ex As Exception
                 PrintLine(1, ex.Message)
                 PrintLine(1, ex.ToString)
@@ -191,6 +194,14 @@ Public Class OPC
             Do While connectionAttempts < 3
                 If Not OPCServer_isAvailable(thisServer) Then           'test to see if the OPC server was terminated
                     connectionAttempts += 1
+                    ' A server object that failed the check is let go before a new one is made.
+                    If thisServer IsNot Nothing Then
+                        Try
+                            thisServer.Disconnect()
+                            Marshal.ReleaseComObject(thisServer)
+                        Catch
+                        End Try
+                    End If
                     thisServer = New OPCAutomation.OPCServerClass
                     CType(thisServer, OPCAutomation.IOPCAutoServer).Connect("ASIControls.LinkOPC.1", "")
                     Sleep(1000)
@@ -299,8 +310,9 @@ Public Class OPC
 
         Catch ex As Exception
             VerifyOPCTag = False
-            MsgBox(ex.Message & vbCrLf & vbCrLf & ItemIDs(1).ToString & ", " & ClientHandles(1).ToString & ", " & itemServerHandles(1).ToString & _
-                ", " & Errors(1).ToString & ", " & DataTypes(1).ToString & ", " & accessPaths(1).ToString)
+            ' The handles and errors are Nothing when the error came before AddItems.
+            MsgBox(ex.Message & vbCrLf & vbCrLf & ItemIDs(1) & ", " & ClientHandles(1) & ", " & If(itemServerHandles Is Nothing, "", itemServerHandles(1)) & _
+                ", " & If(Errors Is Nothing, "", Errors(1)) & ", " & DataTypes(1) & ", " & accessPaths(1))
         Finally
             Try
                 ' When these steps succeed, Server ends as Nothing, so the next getOPCServer call

@@ -140,7 +140,7 @@ Public Module Utility
             If iTime = 1 Then
                 Return "12 Mdnt"
             Else
-                If iTime < 10 Then
+                If iTime < 11 Then
                     Return " " & Format(intHour, "0") & "am"
                 Else
                     Return Format(intHour, "00") & "am"
@@ -150,7 +150,7 @@ Public Module Utility
             If iTime = 13 Then
                 Return "12 Noon"
             Else
-                If iTime < 22 Then
+                If iTime < 23 Then
                     Return " " & Format(intHour - 12, "0") & "pm"
                 Else
                     Return Format(intHour - 12, "00") & "pm"
