@@ -276,6 +276,11 @@ Partial Friend Class Main_Window
 
             gridZones.Redraw = True
             SkipClickEvent = False
+            ' Closed on success already; this close is for the error path.
+            Try
+                rs_Zones.Close()
+            Catch
+            End Try
 
             If gridZones.Rows > 0 Then
 

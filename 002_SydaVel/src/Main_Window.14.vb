@@ -441,7 +441,7 @@ Partial Friend Class Main_Window
     ''' <summary>
     ''' Fills BACDevType combo using values from tbl_BACnetDevices.
     ''' </summary>
-    ''' <param name="thisAttribute">String attribute, or NO_ATTRIBUTE to select the first attribute.</param>
+    ''' <param name="thisAttribute">The device type to select, or NO_ATTRIBUTE to select the first (empty) entry.</param>
     Private Sub fillBACnetDeviceCombo(ByVal thisAttribute As String)
         Try
             Dim rsDevices As ADODB.Recordset = Nothing
