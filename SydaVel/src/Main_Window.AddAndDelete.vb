@@ -8,13 +8,10 @@ Partial Friend Class Main_Window
 	
 	Private Sub btnCreate_ZALDETIA_DB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 		
-		Dim res As Boolean
 		Dim sDir As String
 		
 		sDir = System.Reflection.Assembly.GetExecutingAssembly.Location
 		sDir = Mid(sDir, 1, sDir.LastIndexOf("\") + 1)
-		
-		res = False
 		
 		MsgBox("Database " & sDir & ASI_DB_File & " created. Program will now exit.")
 		
@@ -105,7 +102,7 @@ Partial Friend Class Main_Window
 	' Add a holiday
 	Private Sub cmdAddHoliday_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdAddHoliday.Click
 		
-		activeConn.Execute("INSERT INTO tbl_Holidays (fPK, fHoliday, fDescription) VALUES ('" & Utility.CreatePrimaryKey("16") & "', '" & gdDateClicked.ToString("d") & "', '" & Utility.SQL_Encode(txtHolidayDescription.Text) & "')")
+		activeConn.Execute("INSERT INTO tbl_Holidays (fPK, fHoliday, fDescription) VALUES ('" & Utility.CreatePrimaryKey(TBL_HOLIDAYS) & "', '" & gdDateClicked.ToString("d") & "', '" & Utility.SQL_Encode(txtHolidayDescription.Text) & "')")
 		
 		listHolidays.Items.Add(gdDateClicked.ToString("d") & " - " & txtHolidayDescription.Text)
 		txtHolidayDescription.Text = ""
@@ -178,7 +175,7 @@ Partial Friend Class Main_Window
 		
 		
 		sSQL = "INSERT INTO tbl_BillingRate (fPK, fRate, fName, rUnits, rControlType) " & _
-			" VALUES ('" & Utility.CreatePrimaryKey("11") & "', " & rate & ", '" & rateName & "', '" & rateUnits & "', '" & rateType & "') "
+			" VALUES ('" & Utility.CreatePrimaryKey(TBL_BILLINGRATE) & "', " & rate & ", '" & rateName & "', '" & rateUnits & "', '" & rateType & "') "
 		
 		activeConn.Execute(sSQL)
 		
@@ -212,7 +209,7 @@ cmdAddRate_Click_EXIT:
 			GoTo cmdAddTenant_Click_EXIT
 		End If
 		
-		If comboTenantSchedule.SelectedIndex = -1 Then
+		If comboTenantSchedule.SelectedIndex = NONE_SELECTED Then
 			MsgBox("Please select a Schedule")
 			GoTo cmdAddTenant_Click_EXIT
 		End If
@@ -220,11 +217,11 @@ cmdAddRate_Click_EXIT:
 		sSchedulePK = TenantSchedulePKs(comboTenantSchedule.SelectedIndex + 1)
 		
 		'Create the Mailing address
-		sAddressPK = Utility.CreatePrimaryKey("06")
+		sAddressPK = Utility.CreatePrimaryKey(TBL_ADDRESS)
 		sSQL = "INSERT INTO tbl_Address(fPK, fStreet, fStreet2, fStreet3, fCity, " & "rState_Province, fZip_PostalCode, fDescription)" & "VALUES ('" & sAddressPK & "', '" & Utility.SQL_Encode(txtStreet1.Text) & "','" & Utility.SQL_Encode(txtStreet2.Text) & "','" & Utility.SQL_Encode(txtStreet3.Text) & "', '" & Utility.SQL_Encode(txtCity.Text) & "','" & sStatePK & "','" & Utility.SQL_Encode(txtZipCode.Text) & "', '" & "Mailing Address" & "')"
 		activeConn.Execute(sSQL)
 		
-		sTenantPK = Utility.CreatePrimaryKey("15")
+		sTenantPK = Utility.CreatePrimaryKey(TBL_TENANT)
 		sSQL = "INSERT INTO tbl_Tenant(fPK, fName, rMailingAddress, rBillingAddress, rBillingContact, " & "rSite, rSchedule)" & "VALUES ('" & sTenantPK & "', '" & Utility.SQL_Encode(txtTenantName.Text) & "', '" & sAddressPK & "', '" & sAddressPK & "', '" & "" & "', '" & "" & "', '" & sSchedulePK & "')"
 		
 		activeConn.Execute(sSQL)
@@ -239,7 +236,7 @@ cmdAddRate_Click_EXIT:
 		' Build the associations
 		For Each iloop In lvZones.CheckedIndices
 			' Build a new association table
-			sSQL = "INSERT INTO rel_Tenants_to_Zones(rTenant, rZone, fZoneMultiplier)" & "VALUES ('" & sTenantPK & "', '" & TenantZonePKs(iloop + 1) & "', '" & 1# & "')"
+			sSQL = "INSERT INTO rel_Tenants_to_Zones(rTenant, rZone, fZoneMultiplier)" & "VALUES ('" & sTenantPK & "', '" & TenantZonePKs(iloop + 1) & "', '" & DEFAULT_ZONE_MULTIPLIER & "')"
 			activeConn.Execute(sSQL)
 		Next iloop
 
@@ -277,13 +274,13 @@ cmdAddTenant_Click_EXIT:
 		
 		sAccessCode = txtPassword.Text
 		
-		If Len(sAccessCode) < 4 Then
-            MsgBox("Password must be at least " & 4 & " digits long.")
+		If Len(sAccessCode) < MIN_ACCESSCODE_LEN Then
+            MsgBox("Password must be at least " & MIN_ACCESSCODE_LEN & " digits long.")
             Exit Sub
         End If
 		
-		If Len(sAccessCode) > 20 Then
-            MsgBox("Password cannot exceed " & 20 & " digits.")
+		If Len(sAccessCode) > MAX_ACCESSCODE_LEN Then
+            MsgBox("Password cannot exceed " & MAX_ACCESSCODE_LEN & " digits.")
             Exit Sub
         End If
 		
@@ -319,7 +316,7 @@ cmdAddTenant_Click_EXIT:
             End If
 			
 			
-			sUserPK = Utility.CreatePrimaryKey("14")
+			sUserPK = Utility.CreatePrimaryKey(TBL_USER)
 			
 			' Does this user act as a Account Administrator?
 			If chkboxAdministrator.Checked Then
@@ -414,14 +411,14 @@ cmdAddTenant_Click_EXIT:
 			If IsBlankMaskedEdit(mskinpOPCDeviceAddress, "Device Address") Then Exit Sub
 			
 			iInstance = Val(mskInstanceNumber.ClipText)
-			If iInstance > 512 Then
-                MsgBox("Timer Instance number is greater than the maximum allowable value (" & 512 & ")")
+			If iInstance > MAX_TIMERINSTANCE Then
+                MsgBox("Timer Instance number is greater than the maximum allowable value (" & MAX_TIMERINSTANCE & ")")
                 Exit Sub
             End If
 			
             iDevice = Val(mskinpOPCDeviceAddress.ClipText)
-            If iDevice < 1 Then
-                MsgBox("Device address is less than the minimum allowable value (" & 1 & ")")
+            If iDevice < MIN_DEVICEADDRESS Then
+                MsgBox("Device address is less than the minimum allowable value (" & MIN_DEVICEADDRESS & ")")
                 Exit Sub
             End If
 
@@ -479,9 +476,9 @@ cmdAddTenant_Click_EXIT:
             sSQL = "INSERT INTO tbl_Zone (fPK, fZoneNumber, fName, fOPCTagName, " & _
                     "fDeviceAddress, fInstanceNumber, fDeleted, " & _
                     "rRate, fObjectCode, fAttribute, fEtherlink_Address) " & _
-                    " VALUES ('" & Utility.CreatePrimaryKey("03") & "', " & _
+                    " VALUES ('" & Utility.CreatePrimaryKey(TBL_ZONE) & "', " & _
                     iZone & ", " & "'" & Utility.SQL_Encode(txtZoneName.Text) & "', '" & Utility.SQL_Encode(sOPCTagName) & "', " & _
-                    iDevice & ", " & iInstance & ", " & 0 & ", " & "'" & RateComboPKs(comboRate.SelectedIndex + 1) & "', '" & Utility.SQL_Encode(sObjectCode) & "', '" & Utility.SQL_Encode(sAttribute) & "','" & Utility.SQL_Encode(sIPAddress) & "')"
+                    iDevice & ", " & iInstance & ", " & ActiveDeletedVal & ", " & "'" & RateComboPKs(comboRate.SelectedIndex + 1) & "', '" & Utility.SQL_Encode(sObjectCode) & "', '" & Utility.SQL_Encode(sAttribute) & "','" & Utility.SQL_Encode(sIPAddress) & "')"
             activeConn.Execute(sSQL)
 			
             cmdClearZoneInputs_Click(cmdClearZoneInputs, New System.EventArgs()) ' Clear the inputs now that we've completed a sucessful add
@@ -513,7 +510,7 @@ cmdAddTenant_Click_EXIT:
 		Next iloop
 		
 		comboTenantContact.Items.Clear()
-		comboState.SelectedIndex = -1
+		comboState.SelectedIndex = NONE_SELECTED
 	End Sub
 	
 	Private Sub cmdClearZoneInputs_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdClearZoneInputs.Click
@@ -573,7 +570,7 @@ cmdAddTenant_Click_EXIT:
 		
 		' Verify
 		If Not (gridTenants.Row < gridTenants.FixedRows) Then
-			Response = MsgBox("Delete tenant """ & gridTenants.TextMatrix(iTenantRow, gridTenants.FixedCols - gridTenants.FixedCols) & """?", MsgBoxStyle.YesNo, "Delete tenant")
+			Response = MsgBox("Delete tenant """ & gridTenants.TextMatrix(iTenantRow, TENANTS_NAME_COL) & """?", MsgBoxStyle.YesNo, "Delete tenant")
 			If Response = MsgBoxResult.Yes Then
 				
 				sTenantPK = TenantGridPKs(iTenantRow)
@@ -600,8 +597,8 @@ cmdAddTenant_Click_EXIT:
 				txtStreet3.Text = ""
 				txtCity.Text = ""
 				txtZipCode.Text = ""
-				comboState.SelectedIndex = -1
-				comboTenantContact.SelectedIndex = -1
+				comboState.SelectedIndex = NONE_SELECTED
+				comboTenantContact.SelectedIndex = NONE_SELECTED
 				lvZones.Items.Clear()
 			Else
 				Exit Sub 'the user said No

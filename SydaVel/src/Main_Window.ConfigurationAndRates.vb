@@ -225,7 +225,7 @@ Partial Friend Class Main_Window
             'Default tenant is the one running this program
             If IsDBNull(setup_rs.Fields("rMasterTenant").Value) Then
 
-                comboMasterTenant.SelectedIndex = -1
+                comboMasterTenant.SelectedIndex = NONE_SELECTED
             Else
                 Dim sPK As String
                 sPK = CStr(setup_rs.Fields("rMasterTenant").Value)
@@ -467,10 +467,10 @@ Partial Friend Class Main_Window
         gridRates.set_ColAlignment(2, MSFlexGridLib.AlignmentSettings.flexAlignRightCenter)
         gridRates.set_ColAlignment(3, MSFlexGridLib.AlignmentSettings.flexAlignRightCenter)
         ' Row 0 is the heading row, which is why rate rows start at 1.
-        gridRates.set_TextMatrix(0, 0, "Name")
-        gridRates.set_TextMatrix(0, 1, "Billing Rate")
-        gridRates.set_TextMatrix(0, 2, "Units")
-        gridRates.set_TextMatrix(0, 3, "Type")
+        gridRates.set_TextMatrix(TITLE_ROW, RATES_NAME_COL, "Name")
+        gridRates.set_TextMatrix(TITLE_ROW, RATES_RATE_COL, "Billing Rate")
+        gridRates.set_TextMatrix(TITLE_ROW, RATES_UNITS_COL, "Units")
+        gridRates.set_TextMatrix(TITLE_ROW, RATES_TYPE_COL, "Type")
         'sort out the units (hours, minutes, days, shifts, etc)
 
         sSQL = "SELECT * FROM tbl_BillingUnits"

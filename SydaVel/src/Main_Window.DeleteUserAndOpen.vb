@@ -22,7 +22,7 @@ Partial Friend Class Main_Window
 		selGridRow = gridUsers.Row
 		' Rows below FixedRows are headers and hold no user, so they lead to the selection prompt.
 		If gridUsers.Row >= gridUsers.FixedRows Then
-			response = MsgBox("Delete user """ & gridUsers.get_TextMatrix(CInt(selGridRow), 0) & """ from Tenant """ & gridUsers.get_TextMatrix(CInt(selGridRow), 1) & """?", MsgBoxStyle.YesNo, "Delete user")
+			response = MsgBox("Delete user """ & gridUsers.get_TextMatrix(CInt(selGridRow), USERS_NAME_COL) & """ from Tenant """ & gridUsers.get_TextMatrix(CInt(selGridRow), USERS_TENANT_COL) & """?", MsgBoxStyle.YesNo, "Delete user")
 			If response = MsgBoxResult.Yes Then
 				UserPK = UserGridPKs(selGridRow)
 				
@@ -44,7 +44,7 @@ Partial Friend Class Main_Window
 				
 				txtFirstName.Text = ""
 				txtLastName.Text = ""
-				comboUserTenant.SelectedIndex = -1
+				comboUserTenant.SelectedIndex = NONE_SELECTED
 				listTenantZones.Items.Clear()
 				txtPassword.Text = ""
 				

@@ -264,7 +264,7 @@ Partial Friend Class Main_Window
 
         For cnt = 0 To idx - 1
             With myScheduleDaySegments(cnt)
-                strSchedule = "INSERT INTO tbl_Schedule_Segments (fPK, rSchedule, rScheduleState, fStartHour) VALUES ('" & CreatePrimaryKey("12") & "', '" & Replace(scheduleID, "'", "''") & "', '" & .ScheduleState & "', '" & CStr(.startHour) & "')"
+                strSchedule = "INSERT INTO tbl_Schedule_Segments (fPK, rSchedule, rScheduleState, fStartHour) VALUES ('" & CreatePrimaryKey(TBL_SCHEDULE_SEGMENTS) & "', '" & Replace(scheduleID, "'", "''") & "', '" & .ScheduleState & "', '" & CStr(.startHour) & "')"
                 activeConn.Execute(strSchedule)
             End With
         Next cnt
@@ -329,9 +329,9 @@ Partial Friend Class Main_Window
 
         Select Case sValue
             Case Main_Window.BILLABLE_SYMBOL
-                convertValueToState = "2290897FF2B94B8795EB"
+                convertValueToState = UNOCC_PK
             Case Main_Window.NON_BILLABLE_SYMBOL
-                convertValueToState = "220F3B7965544F388BCD"
+                convertValueToState = OCCUPIED_PK
         End Select
 
     End Function

@@ -144,7 +144,7 @@ Partial Friend Class Main_Window
                     activeConn.Execute("ALTER TABLE tbl_Configuration ADD rManagementCompanyAddress varchar(20), fDBKey varchar(255)")
                     ' One key is used for both the new address row and the configuration's
                     ' reference to it, so the two must come from this single call.
-                    Dim streetKey As String = CreatePrimaryKey("06")
+                    Dim streetKey As String = CreatePrimaryKey(TBL_ADDRESS)
                     Dim stateKey As String = PK_CALIFORNIA
                     ' Street and city are set to single spaces as placeholders.
                     activeConn.Execute("INSERT INTO tbl_Address(fPK, fStreet, fCity, rState_Province, fDescription) " &

@@ -297,7 +297,7 @@ Partial Friend Class Main_Window
             activeConn.Execute("DELETE FROM tbl_Address WHERE fPK = '" & Me.ManagementAddressPK & "'")
 
             'Add new address
-            ManagementAddressPK = CreatePrimaryKey("06")
+            ManagementAddressPK = CreatePrimaryKey(TBL_ADDRESS)
             ManagementStateCode = StatePKs(cboManagementState.SelectedIndex)
             SQLcmd = "INSERT INTO tbl_Address(fPK, fStreet, fStreet2, fStreet3, fCity, rState_Province, fZip_PostalCode, fDescription, fCountryOther)" & _
                 "VALUES ('" & ManagementAddressPK & "', '" & SQL_Encode(txtManagementAddress1.Text) & "','" & SQL_Encode(txtManagementAddress2.Text) & "','" & SQL_Encode(txtManagementAddress3.Text) & "','" & SQL_Encode(txtManagementCity.Text) & "','" & ManagementStateCode & "','" & SQL_Encode(txtManagementZipCode.Text) & "', 'Mailing Address', '" & Replace(txtManagementCountry.Text, "'", "''") & "')"

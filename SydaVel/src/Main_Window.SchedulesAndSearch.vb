@@ -126,8 +126,8 @@ Partial Friend Class Main_Window
 		txtRateName.Text = ""
 		txtRateDollars.Text = ""
 		txtRateCents.Text = ""
-		comboRateUnits.SelectedIndex = -1
-        comboRateType.SelectedIndex = -1
+		comboRateUnits.SelectedIndex = NONE_SELECTED
+        comboRateType.SelectedIndex = NONE_SELECTED
     End Sub
 	
 	Private Sub cmdClearUserInputs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClearUserInputs.Click
@@ -146,7 +146,7 @@ Partial Friend Class Main_Window
     Private Sub cmdDeleteZone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDeleteZone.Click
         Dim iRow As Integer = gridZones.Row
         Dim SQLstring As String
-        Dim response As MsgBoxResult = MsgBox("This will delete zone #" & gridZones.TextMatrix(gridZones.Row, 0) & ".  Proceed with deletion?", MsgBoxStyle.YesNo)
+        Dim response As MsgBoxResult = MsgBox("This will delete zone #" & gridZones.TextMatrix(gridZones.Row, ZoneGridColumns.ZoneColumn) & ".  Proceed with deletion?", MsgBoxStyle.YesNo)
         If response = MsgBoxResult.No Then Exit Sub
 
         ' The zone row and its user and tenant links are removed by the same key taken from the
@@ -337,13 +337,13 @@ Partial Friend Class Main_Window
                 Exit Sub
             End If
 
-            sNewScheduleID = Utility.CreatePrimaryKey("02")
+            sNewScheduleID = Utility.CreatePrimaryKey(TBL_SCHEDULE)
             ' Single quotes are doubled so a name like O'Neil stays one SQL string literal.
             activeConn.Execute("INSERT INTO tbl_Schedule (fPK, fName, rCreator) VALUES ('" & sNewScheduleID & "', '" & Replace(sName, "'", "''") & "', '1477A1302CE8491E971F')")
 
             ' The new schedule gets one segment at hour 0 with this state key, so it first shows
             ' the whole week as BILLABLE_SYMBOL.
-            activeConn.Execute("INSERT INTO tbl_Schedule_Segments(fPK, rSchedule, fStartHour, rScheduleState) VALUES ('" & Utility.CreatePrimaryKey("12") & "', '" & sNewScheduleID & "', '0', '2290897FF2B94B8795EB')")
+            activeConn.Execute("INSERT INTO tbl_Schedule_Segments(fPK, rSchedule, fStartHour, rScheduleState) VALUES ('" & Utility.CreatePrimaryKey(TBL_SCHEDULE_SEGMENTS) & "', '" & sNewScheduleID & "', '0', '2290897FF2B94B8795EB')")
 
             comboSchedules.Items.Add(sName)
             iCount = comboSchedules.Items.Count

@@ -91,27 +91,24 @@ Partial Friend Class Main_Window
 		WriteSchedule_ToDB()
 	End Sub
 	Private Sub cmdSetHoursBillable_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSetHoursBillable.Click
-		Dim sCellSymbol As String = BILLABLE_SYMBOL
 		'Set all clicked cells to the billable hour symbol
-		UpdateGridCells((sCellSymbol))
+		UpdateGridCells(BILLABLE_SYMBOL)
 	End Sub
 	Private Sub cmdSetNonBillableHours_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSetNonBillableHours.Click
-		Dim sCellSymbol As String = NON_BILLABLE_SYMBOL
 		'Set all clicked cells to the NON_billable hour symbol
-		UpdateGridCells((sCellSymbol))
+		UpdateGridCells(NON_BILLABLE_SYMBOL)
 	End Sub
 	Private Sub cmdUpdateRate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdUpdateRate.Click
 		Dim dlgResult As MsgBoxResult
 		Dim sRatePK, sSQL, strControlType As String
 		Dim iRow As Short
-		Dim iControl As Short = 0
 		
 		iRow = CShort(gridRates.Row)
 		Try
 			
 			Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 			
-			dlgResult = MsgBox("Update Rate named """ & gridRates.TextMatrix(iRow, 0) & """?", MsgBoxStyle.YesNo, "Update Rate")
+			dlgResult = MsgBox("Update Rate named """ & gridRates.TextMatrix(iRow, RATES_NAME_COL) & """?", MsgBoxStyle.YesNo, "Update Rate")
 			If dlgResult = MsgBoxResult.Yes Then
 				sRatePK = RateGridPKs(iRow)
 				
@@ -127,16 +124,16 @@ Partial Friend Class Main_Window
 				activeConn.Execute(sSQL)
 				
 				iRow = CShort(gridRates.Row)
-				gridRates.TextMatrix(iRow, 0) = Trim(txtRateName.Text) 'update grid data
+				gridRates.TextMatrix(iRow, RATES_NAME_COL) = Trim(txtRateName.Text) 'update grid data
 				' The grid shows whole dollars when cents are empty or zero. Dollars 12 with cents
 				' 50 shows "12.50", and with cents 0 shows "12".
 				If txtRateCents.Text = "" Or txtRateCents.Text = "0" Or txtRateCents.Text = "00" Then
-					gridRates.TextMatrix(iRow, 1) = txtRateDollars.Text
+					gridRates.TextMatrix(iRow, RATES_RATE_COL) = txtRateDollars.Text
 				Else
-					gridRates.TextMatrix(iRow, 1) = txtRateDollars.Text & "." & txtRateCents.Text
+					gridRates.TextMatrix(iRow, RATES_RATE_COL) = txtRateDollars.Text & "." & txtRateCents.Text
 				End If
-				gridRates.TextMatrix(iRow, 2) = comboRateUnits.Text
-				gridRates.TextMatrix(iRow, 3) = comboRateType.Text
+				gridRates.TextMatrix(iRow, RATES_UNITS_COL) = comboRateUnits.Text
+				gridRates.TextMatrix(iRow, RATES_TYPE_COL) = comboRateType.Text
 				
 			End If
 		Catch ex As Exception
@@ -151,7 +148,6 @@ Partial Friend Class Main_Window
 		Dim sQuery, sTenantPK, sTenantContactPK, sSelectedStatePK, strTenantScheduleAsPick, sTenantSchedulePK As String
 		Dim ss As Tenant_Address
 		Dim iRow As Short
-		Dim iControl As Short = 0
 		Dim rs As Recordset
 		Dim sStreetAddressPK As String
 		
@@ -159,7 +155,7 @@ Partial Friend Class Main_Window
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor 'change mouse cursor to hour glass for a minute
 		
 		iRow = CShort(gridTenants.Row)
-		dlgResult = MsgBox("Update tenant """ & gridTenants.TextMatrix(iRow, 0) & """ with this data?", MsgBoxStyle.YesNo, "Update Tenant")
+		dlgResult = MsgBox("Update tenant """ & gridTenants.TextMatrix(iRow, TENANTS_NAME_COL) & """ with this data?", MsgBoxStyle.YesNo, "Update Tenant")
 		If dlgResult = MsgBoxResult.Yes Then
 			'Make sure a tenant is selected from the grid
 			sTenantPK = TenantGridPKs(iRow)
@@ -183,7 +179,7 @@ Partial Friend Class Main_Window
 			' Computed before the -1 check. With no selection it becomes 0, but it is only used in
 			' the branch where a schedule is picked.
 			strTenantScheduleAsPick = CInt(comboTenantSchedule.SelectedIndex + 1)
-			If comboTenantSchedule.SelectedIndex = -1 Then
+			If comboTenantSchedule.SelectedIndex = NONE_SELECTED Then
 				MsgBox("Please select a Schedule")
 			Else
 				sTenantSchedulePK = TenantSchedulePKs(strTenantScheduleAsPick)
@@ -217,17 +213,17 @@ Partial Friend Class Main_Window
 				
 				'update the tenant name on the grid, it could have changed since we read from the grid
 				iRow = CShort(gridTenants.Row)
-				gridTenants.TextMatrix(iRow, 0) = Trim(txtTenantName.Text)
-				gridTenants.TextMatrix(iRow, 5) = TenantScheduleNames(strTenantScheduleAsPick)
+				gridTenants.TextMatrix(iRow, TENANTS_NAME_COL) = Trim(txtTenantName.Text)
+				gridTenants.TextMatrix(iRow, TENANTS_SCHEDULE_COL) = TenantScheduleNames(strTenantScheduleAsPick)
 				' Read back after SaveTenantZoneData so the grid shows the zones just saved.
-				gridTenants.TextMatrix(iRow, 4) = getTenantZones(sTenantPK, cTenantZones, True)
-				gridTenants.TextMatrix(iRow, 1) = ss.Street
-				gridTenants.TextMatrix(iRow, 2) = ss.CityStateZip
-				gridTenants.TextMatrix(iRow, 3) = ss.Country
+				gridTenants.TextMatrix(iRow, TENANTS_ZONES_COL) = getTenantZones(sTenantPK, cTenantZones, True)
+				gridTenants.TextMatrix(iRow, TENANTS_ADDRESSLINE1_COL) = ss.Street
+				gridTenants.TextMatrix(iRow, TENANTS_ADDRESSLINE2_COL) = ss.CityStateZip
+				gridTenants.TextMatrix(iRow, TENANTS_ADDRESSLINE3_COL) = ss.Country
 				If sTenantContactPK = "" Then
-					gridTenants.TextMatrix(iRow, 6) = ""
+					gridTenants.TextMatrix(iRow, TENANTS_CONTACT_COL) = ""
 				Else
-					gridTenants.TextMatrix(iRow, 6) = comboTenantContact.Text
+					gridTenants.TextMatrix(iRow, TENANTS_CONTACT_COL) = comboTenantContact.Text
 				End If
 				
 				'Remove and users in this tenant from any zones that aren't linked to that tenant
@@ -246,20 +242,18 @@ GetOutTaDodge:
 		Dim sQuery As String
 		Dim strUserPK, strPassword As String
 		Dim strLogin, strPhoneNumber As String
-		Dim iRow, iControl As Short
+		Dim iRow As Short
 		Dim iAdministrator As Integer = 0
 		Dim iSuperUser As Integer = 0
 		
 		Try
-			iControl = 0
-			
 			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor 'change mouse to hour glass for second or two
 			
 			iRow = CShort(gridUsers.Row)
 			' A user's tenant is fixed after creation. The combo text is compared with grid column
 			' 1 to detect a change.
-			If Trim(comboUserTenant.Text) <> Trim(gridUsers.TextMatrix(iRow, 1)) Then
-				MsgBox("Cannot change the tenant a user is associated to.  " & "You can revert this user to tenant """ & gridUsers.TextMatrix(iRow, 1) & """ to update user data, " & "or delete this user and add a new one at tenant """ & comboUserTenant.Text & """.")
+			If Trim(comboUserTenant.Text) <> Trim(gridUsers.TextMatrix(iRow, USERS_TENANT_COL)) Then
+				MsgBox("Cannot change the tenant a user is associated to.  " & "You can revert this user to tenant """ & gridUsers.TextMatrix(iRow, USERS_TENANT_COL) & """ to update user data, " & "or delete this user and add a new one at tenant """ & comboUserTenant.Text & """.")
 				Exit Sub
 			End If
 			
@@ -291,10 +285,10 @@ GetOutTaDodge:
 			End If
 			
 			'Check for a valid length password
-			If strPassword.Length > 20 Then
+			If strPassword.Length > MAX_ACCESSCODE_LEN Then
 				MsgBox("The password is too long. Try again with a different unique password.")
 				Exit Sub
-			ElseIf strPassword.Length < 4 Then 
+			ElseIf strPassword.Length < MIN_ACCESSCODE_LEN Then 
 				MsgBox("The password is too short.  Try again with a different unique password.")
 				Exit Sub
 			End If
@@ -343,16 +337,16 @@ GetOutTaDodge:
 			
 			
 			iRow = CShort(gridUsers.Row)
-			gridUsers.TextMatrix(iRow, 0) = Trim(txtFirstName.Text) & " " & Trim(txtLastName.Text)
-			gridUsers.TextMatrix(iRow, 2) = Trim(txtLogin.Text)
-			gridUsers.TextMatrix(iRow, 1) = comboUserTenant.Text
-			gridUsers.TextMatrix(iRow, 3) = "********" 'password
-			gridUsers.TextMatrix(iRow, 4) = getUserZones(strUserPK, TenantPKs(comboUserTenant.SelectedIndex + 1))
-			gridUsers.TextMatrix(iRow, 5) = Trim(txtPhoneNumber.Text)
+			gridUsers.TextMatrix(iRow, USERS_NAME_COL) = Trim(txtFirstName.Text) & " " & Trim(txtLastName.Text)
+			gridUsers.TextMatrix(iRow, USERS_LOGIN_COL) = Trim(txtLogin.Text)
+			gridUsers.TextMatrix(iRow, USERS_TENANT_COL) = comboUserTenant.Text
+			gridUsers.TextMatrix(iRow, USERS_ACCESSCODE_COL) = "********" 'password
+			gridUsers.TextMatrix(iRow, USERS_ZONES_COL) = getUserZones(strUserPK, TenantPKs(comboUserTenant.SelectedIndex + 1))
+			gridUsers.TextMatrix(iRow, USERS_PHONE_NUMBER_COL) = Trim(txtPhoneNumber.Text)
 			If (iAdministrator <> False) Then
-				gridUsers.TextMatrix(iRow, 6) = "Yes"
+				gridUsers.TextMatrix(iRow, USERS_ADMIN_COL) = "Yes"
 			Else
-				gridUsers.TextMatrix(iRow, 6) = "No"
+				gridUsers.TextMatrix(iRow, USERS_ADMIN_COL) = "No"
 			End If
 			
 			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -367,15 +361,13 @@ GetOutTaDodge:
 		
 		Dim dlgResult As MsgBoxResult
 		Dim sZonePK, sQuery As String
-		Dim iRow, iControl As Short
+		Dim iRow As Short
 		Dim sZoneNumber, sZoneName, sTenantPK, sOPCDeviceAddress, sZoneInstanceNumber, sOPCTagName, sObjectCode, sAttribute As String
 		Dim lngDeviceAddress As Long
 		
-		iControl = 0
-		
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor 'change mouse to hour glass for second or two
 		iRow = CShort(gridZones.Row)
-		dlgResult = MsgBox("Update zone #""" & gridZones.TextMatrix(iRow, 0) & """ - named """ & gridZones.TextMatrix(iRow, 1) & """?", MsgBoxStyle.YesNo, "Update zone")
+		dlgResult = MsgBox("Update zone #""" & gridZones.TextMatrix(iRow, ZoneGridColumns.ZoneColumn) & """ - named """ & gridZones.TextMatrix(iRow, ZoneGridColumns.ZoneNameColumn) & """?", MsgBoxStyle.YesNo, "Update zone")
 		If dlgResult = MsgBoxResult.Yes Then
 			'Make sure a zone is selected from the grid
 			sZonePK = ZoneGridPKs(iRow)
@@ -435,8 +427,8 @@ GetOutTaDodge:
 						' The UPDATE above wrote these as blank; the grid columns filled below from
 						' the same controls show blanks for BACnet zones too.
 						txtOPCTagName.Text = "" 'clear out OPC tag name 
-						comboAttribute.SelectedIndex = -1 'clear out Attribute (OSI PI specific)
-						comboObjectType.SelectedIndex = -1 'clear out Object Type (OSI PI specific)
+						comboAttribute.SelectedIndex = NONE_SELECTED 'clear out Attribute (OSI PI specific)
+						comboObjectType.SelectedIndex = NONE_SELECTED 'clear out Object Type (OSI PI specific)
 						
 						' The cleared mask is read back into grid column 4 below, so for these
 						' devices the grid shows an empty instance number.
@@ -465,16 +457,16 @@ GetOutTaDodge:
 			
 			
 			'update the zone name on the grid, it could have changed since we read from the grid (this update is redundant may be faster without it but no retested)
-			gridZones.TextMatrix(iRow, 0) = mskinpZoneNumber.ClipText
-			gridZones.TextMatrix(iRow, 1) = Trim(txtZoneName.Text)
-			gridZones.TextMatrix(iRow, 2) = txtOPCTagName.Text
-			gridZones.TextMatrix(iRow, 3) = mskinpOPCDeviceAddress.ClipText
-			gridZones.TextMatrix(iRow, 4) = mskInstanceNumber.ClipText
-			gridZones.TextMatrix(iRow, 7) = comboRate.Text
-			gridZones.TextMatrix(iRow, 6) = comboAttribute.Text
-			gridZones.TextMatrix(iRow, 5) = comboObjectType.Text
-			gridZones.TextMatrix(iRow, 10) = If(isBACnet.Checked, "bacnet", "") '"Is BACnet" column 
-			gridZones.TextMatrix(iRow, 11) = BACDevType.Text
+			gridZones.TextMatrix(iRow, ZoneGridColumns.ZoneColumn) = mskinpZoneNumber.ClipText
+			gridZones.TextMatrix(iRow, ZoneGridColumns.ZoneNameColumn) = Trim(txtZoneName.Text)
+			gridZones.TextMatrix(iRow, ZoneGridColumns.OPCColumn) = txtOPCTagName.Text
+			gridZones.TextMatrix(iRow, ZoneGridColumns.DeviceColumn) = mskinpOPCDeviceAddress.ClipText
+			gridZones.TextMatrix(iRow, ZoneGridColumns.InstanceNumberColumn) = mskInstanceNumber.ClipText
+			gridZones.TextMatrix(iRow, ZoneGridColumns.RateColumn) = comboRate.Text
+			gridZones.TextMatrix(iRow, ZoneGridColumns.AttributeColumn) = comboAttribute.Text
+			gridZones.TextMatrix(iRow, ZoneGridColumns.TypeColumn) = comboObjectType.Text
+			gridZones.TextMatrix(iRow, ZoneGridColumns.BACnetFlagColumn) = If(isBACnet.Checked, BACNET_TEXT_FLAG, "") '"Is BACnet" column 
+			gridZones.TextMatrix(iRow, ZoneGridColumns.BACnetDeviceColumn) = BACDevType.Text
 			
 		End If
 		
@@ -491,17 +483,17 @@ GetOutTaDodge:
 		If DefInstance.IsInitializing Then Exit Sub
 		
 		
-		If comboRate.SelectedIndex > -1 Then 'make sure the selection box is cleared before forcing a selection
-			lblBillingRate.Text = CStr(RateComboUnits(comboRate.SelectedIndex + 1))
+		If comboRate.SelectedIndex > NONE_SELECTED Then 'make sure the selection box is cleared before forcing a selection
+			lblBillingRate.Text = RateComboUnits(comboRate.SelectedIndex + 1)
 		End If
 		
 	End Sub
 	Private Sub comboState_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comboState.SelectedIndexChanged
 		If DefInstance.IsInitializing Then Exit Sub
 		
-		If comboState.SelectedIndex > -1 Then ' make sure the selection box is cleared before forcing a selection
+		If comboState.SelectedIndex > NONE_SELECTED Then ' make sure the selection box is cleared before forcing a selection
 			' Item data 1 marks a US entry. Every other state or province is shown as Canada.
-			If VB6.GetItemData(comboState, comboState.SelectedIndex) = 1 Then
+			If VB6.GetItemData(comboState, comboState.SelectedIndex) = COUNTRY_USA Then
 				lblCountry.Text = DEFAULT_COUNTRY 'if US
 			Else
 				lblCountry.Text = "Canada"
@@ -514,12 +506,10 @@ GetOutTaDodge:
 	''' country label.
 	''' </summary>
 	Private Sub comboState_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles comboState.KeyUp
-		Dim KeyCode As Short = eventArgs.KeyCode
-		Dim Shift As Short = eventArgs.KeyData \ &H10000
 		
 		
-		If comboState.SelectedIndex > -1 Then 'make sure the selection box is cleared before forcing a selection
-			If VB6.GetItemData(comboState, comboState.SelectedIndex) = 1 Then
+		If comboState.SelectedIndex > NONE_SELECTED Then 'make sure the selection box is cleared before forcing a selection
+			If VB6.GetItemData(comboState, comboState.SelectedIndex) = COUNTRY_USA Then
 				lblCountry.Text = DEFAULT_COUNTRY 'if US
 			Else
 				lblCountry.Text = "Canada"
@@ -539,8 +529,6 @@ GetOutTaDodge:
 	''' which controls are enabled.
 	''' </summary>
 	Private Sub comboUserTenant_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles comboUserTenant.KeyUp
-		Dim KeyCode As Short = eventArgs.KeyCode
-		Dim Shift As Short = eventArgs.KeyData \ &H10000
 		
 		'Setup access based on the tenant that the user is under
 		UpdateControlsEnabled_byTenantPick()

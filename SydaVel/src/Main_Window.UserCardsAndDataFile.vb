@@ -736,7 +736,7 @@ Partial Friend Class Main_Window
                 ' Re-assigning the selected item undoes the typed change. When nothing was
                 ' selected, the first item is taken, which needs a non-empty list.
                 comboAttribute.SelectedItem = sTemp 'reset the cursor
-                If comboAttribute.SelectedIndex = -1 Then comboAttribute.SelectedIndex = 0
+                If comboAttribute.SelectedIndex = NONE_SELECTED Then comboAttribute.SelectedIndex = 0
                 comboAttribute.Refresh()
         End Select
 
@@ -779,8 +779,8 @@ Partial Friend Class Main_Window
         ' Checking BACnet clears the OPC object type, attribute and tag name, and unchecking puts
         ' the device type back on index 0.
         If isBACnet.Checked Then
-            comboAttribute.SelectedIndex = -1
-            comboObjectType.SelectedIndex = -1
+            comboAttribute.SelectedIndex = NONE_SELECTED
+            comboObjectType.SelectedIndex = NONE_SELECTED
             txtOPCTagName.Text = ""
         Else
             Me.BACDevType.SelectedIndex = 0

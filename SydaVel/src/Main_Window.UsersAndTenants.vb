@@ -145,7 +145,7 @@ Partial Friend Class Main_Window
 		
 		'UPGRADE_WARNING: Use of Null/IsNull() detected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="2EED02CB-5C0E-4DC1-AE94-4FAA3A30F51A"'
 		If IsDBNull(thisTenantPK) Then
-			thisComboBox.SelectedIndex = -1
+			thisComboBox.SelectedIndex = NONE_SELECTED
 		Else
 			For beenThere = 1 To thisComboBox.Items.Count
 				If TenantPKs(beenThere) = thisTenantPK Then
@@ -282,13 +282,13 @@ Partial Friend Class Main_Window
 		gridTenants.set_ColAlignment(5, 7)
 		gridTenants.set_ColAlignment(6, 7)
 
-		gridTenants.set_TextMatrix(0, 0, "Tenant Name")
-		gridTenants.set_TextMatrix(0, 1, "Street Address")
-		gridTenants.set_TextMatrix(0, 2, "State/Province")
-		gridTenants.set_TextMatrix(0, 3, "Country")
-		gridTenants.set_TextMatrix(0, 4, "Zones")
-		gridTenants.set_TextMatrix(0, 5, "Schedule")
-		gridTenants.set_TextMatrix(0, 6, "Tenant Contact")
+		gridTenants.set_TextMatrix(TITLE_ROW, TENANTS_NAME_COL, "Tenant Name")
+		gridTenants.set_TextMatrix(TITLE_ROW, TENANTS_ADDRESSLINE1_COL, "Street Address")
+		gridTenants.set_TextMatrix(TITLE_ROW, TENANTS_ADDRESSLINE2_COL, "State/Province")
+		gridTenants.set_TextMatrix(TITLE_ROW, TENANTS_ADDRESSLINE3_COL, "Country")
+		gridTenants.set_TextMatrix(TITLE_ROW, TENANTS_ZONES_COL, "Zones")
+		gridTenants.set_TextMatrix(TITLE_ROW, TENANTS_SCHEDULE_COL, "Schedule")
+		gridTenants.set_TextMatrix(TITLE_ROW, TENANTS_CONTACT_COL, "Tenant Contact")
 		
 		'now find out the states/provinces known to the system and add them to the combo lists
 		aSQLStr = "SELECT fStateCode2, fCountryName, fPK FROM tbl_State_Province_Country ORDER BY fStateCode2 ASC"

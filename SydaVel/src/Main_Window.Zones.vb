@@ -241,7 +241,7 @@ Partial Friend Class Main_Window
             ' shaded.
             For iCounter = 0 To gridZones.Rows - 1
 
-                If gridZones.get_TextMatrix(iCounter, ZoneGridColumns.BACnetFlagColumn) = "bacnet" Then
+                If gridZones.get_TextMatrix(iCounter, ZoneGridColumns.BACnetFlagColumn) = BACNET_TEXT_FLAG Then
 
                     Try
 
@@ -355,18 +355,18 @@ Partial Friend Class Main_Window
         gridZones.set_ColAlignment(ZoneGridColumns.BACnetFlagColumn, 4)
         gridZones.set_ColAlignment(ZoneGridColumns.BACnetDeviceColumn, 7)
 
-        gridZones.set_TextMatrix(0, ZoneGridColumns.ZoneColumn, "Zone #")
-        gridZones.set_TextMatrix(0, ZoneGridColumns.ZoneNameColumn, "Name")
-        gridZones.set_TextMatrix(0, ZoneGridColumns.OPCColumn, "OPC Device")
-        gridZones.set_TextMatrix(0, ZoneGridColumns.TenantColumn, "Tenant Name")
-        gridZones.set_TextMatrix(0, ZoneGridColumns.DeviceColumn, "Address")
-        gridZones.set_TextMatrix(0, ZoneGridColumns.RateColumn, "Rate")
-        gridZones.set_TextMatrix(0, ZoneGridColumns.TypeColumn, "Type")
-        gridZones.set_TextMatrix(0, ZoneGridColumns.AttributeColumn, "Attribute")
-        gridZones.set_TextMatrix(0, ZoneGridColumns.UnitsColumn, "Units")
-        gridZones.set_TextMatrix(0, ZoneGridColumns.InstanceNumberColumn, "Inst#")
-        gridZones.set_TextMatrix(0, ZoneGridColumns.BACnetFlagColumn, "BACnet?")
-        gridZones.set_TextMatrix(0, ZoneGridColumns.BACnetDeviceColumn, "BACnet device")
+        gridZones.set_TextMatrix(TITLE_ROW, ZoneGridColumns.ZoneColumn, "Zone #")
+        gridZones.set_TextMatrix(TITLE_ROW, ZoneGridColumns.ZoneNameColumn, "Name")
+        gridZones.set_TextMatrix(TITLE_ROW, ZoneGridColumns.OPCColumn, "OPC Device")
+        gridZones.set_TextMatrix(TITLE_ROW, ZoneGridColumns.TenantColumn, "Tenant Name")
+        gridZones.set_TextMatrix(TITLE_ROW, ZoneGridColumns.DeviceColumn, "Address")
+        gridZones.set_TextMatrix(TITLE_ROW, ZoneGridColumns.RateColumn, "Rate")
+        gridZones.set_TextMatrix(TITLE_ROW, ZoneGridColumns.TypeColumn, "Type")
+        gridZones.set_TextMatrix(TITLE_ROW, ZoneGridColumns.AttributeColumn, "Attribute")
+        gridZones.set_TextMatrix(TITLE_ROW, ZoneGridColumns.UnitsColumn, "Units")
+        gridZones.set_TextMatrix(TITLE_ROW, ZoneGridColumns.InstanceNumberColumn, "Inst#")
+        gridZones.set_TextMatrix(TITLE_ROW, ZoneGridColumns.BACnetFlagColumn, "BACnet?")
+        gridZones.set_TextMatrix(TITLE_ROW, ZoneGridColumns.BACnetDeviceColumn, "BACnet device")
 
         ' ShowZone relies on this order: CAL must be index 0 and TIM index 1.
         comboObjectType.Items.Clear()
@@ -485,7 +485,7 @@ Partial Friend Class Main_Window
                     If Utility.isASIC1Device(rsDetails.Fields("fBACnetDeviceCode").Value) Then
                         'Instance# doesn't mean anything on a BACnet device, so hide it.
 
-                        comboAttribute.SelectedIndex = -1
+                        comboAttribute.SelectedIndex = NONE_SELECTED
 
                         mskInstanceNumber.CtlText = ""
                         mskInstanceNumber.Mask = ""
@@ -518,7 +518,7 @@ Partial Friend Class Main_Window
                         fillAttributesCombo(CStr(1), rsDetails.Fields("fAttribute").Value)
 
                     Case Else
-                        comboObjectType.SelectedIndex = -1
+                        comboObjectType.SelectedIndex = NONE_SELECTED
                         'fill the combobox with the attributes for etherlink devices
                         fillAttributesCombo(CStr(-1), rsDetails.Fields("fAttribute").Value)
 
