@@ -114,8 +114,6 @@ Partial Friend Class Main_Window
 	Private Sub cmdAddRate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdAddRate.Click
 		
 		Dim sSQL As String
-		Const msubName As String = "cmdAddRate_Click"
-		Dim LS_Rate As Recordset
 		
 		Dim rate As Double
 		Dim rateName As String
@@ -126,17 +124,11 @@ Partial Friend Class Main_Window
 		Dim sRatePK As String
 		
 		Dim iGridRate As Short
-		Dim sGridName As String
-		Dim sGridUnits As String
 		
-		Dim sTempRate As String
 		
-		Dim sPK As String
 		Dim rs As Recordset
         
-		Dim sRateChosen As String
 		
-		Const iERR_PRIMARYKEYNOTCREATED As Short = 1
 		
 		iRow = 0
 		
@@ -259,11 +251,7 @@ cmdAddTenant_Click_EXIT:
 		Dim sUserPK As String
 		Dim sLogin As String
 		Dim sPhoneNumber As String
-		Dim sFirstName As String
-		Dim sLastName As String
 		
-		Dim iAccountAdministrator As Short
-		Dim iSuperUser As Short
 		Dim iTenantIndex As Short
 		Dim iError As Short
 		Dim iAdmin As Integer
@@ -384,26 +372,16 @@ cmdAddTenant_Click_EXIT:
 		
 		Try
 			
-			Dim iErr As Short
 			Dim iZone As Integer
 			Dim iDevice As Integer
 			Dim iInstance As Short
-			Dim sError As String
 			Dim rs As Recordset
 			Dim sSQL As String
 			Dim sOPCTagName As String
-			Dim Index As Short
 			Dim sObjectCode As String
 			Dim sAttribute As String
 			Dim sIPAddress As String
             
-			Const iERR_IDNUMBER_NUMERIC_TEXT As Short = 1
-			Const iERR_PRIMARYKEYNOTCREATED As Short = 2
-			Const iERR_READERROR As Short = 3
-			Const iERR_WRITEERROR As Short = 4
-			Const iERR_USERCANCELLED_OPERATION As Short = 5
-			Const iERR_INSTANCENUMBERVALUE As Short = 6
-			Const iERR_DEVICEADDRESSVALUE As Short = 7
 			
 			If IsBlankMaskedEdit(mskinpZoneNumber, "Zone number") Then Exit Sub
 			If IsBlankTextBox(txtZoneName, "Zone name") Then Exit Sub
@@ -534,7 +512,6 @@ cmdAddTenant_Click_EXIT:
 		Dim Response As MsgBoxResult
 		Dim sSQL As String
 		Dim iDate As Short
-		Dim rs As Recordset
 		Dim sDescription As String
 		Dim sDate As String
 		
@@ -558,7 +535,6 @@ cmdAddTenant_Click_EXIT:
 	' Flag this tenant for deletion
 	Private Sub cmdDeleteTenant_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdDeleteTenant.Click
 		
-		Dim iloop As Short
 		Dim Response As MsgBoxResult
 		Dim sSQL As String
 		Dim sTenantPK As String

@@ -50,7 +50,6 @@ Partial Friend Class Main_Window
     End Sub
 
     Public Sub Read_DBMaint_Data_fromDB()
-        Dim setup_rs As ADODB.Recordset
 
 
         Try
@@ -455,7 +454,6 @@ Partial Friend Class Main_Window
         Dim setup_rs As ADODB.Recordset
         Dim sSQL As String
         Dim thisCount As Short
-        Dim theLine As String
 
         'Set column headings and column widths
         gridRates.set_ColWidth(0, 3800)

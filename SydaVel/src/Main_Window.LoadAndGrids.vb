@@ -69,13 +69,10 @@ Partial Friend Class Main_Window
         ShowRate(CShort(gridRates.Row))
     End Sub
     Private Sub gridSchedule_SelChange(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles gridSchedule.SelChange
-        Dim EndingState As Short
         Dim StartRow As Short
         Dim StopRow As Short
         Dim StartCol As Short
         Dim StopCol As Short
-
-        EndingState = 1
 
         ' The selection is normalised so that Start is never greater than Stop whichever way it
         ' was dragged, because UpdateGridCells loops upward from Start to Stop.
@@ -219,9 +216,9 @@ Partial Friend Class Main_Window
         idx = 0
         ' Rows 1 to 7 are Monday to Sunday and sHour counts hours from Monday 12 a, so billable
         ' from Tuesday 8 a is written with start hour 24 + 8 = 32.
-        For iDay = 1 To 7
+        For iDay = MONDAY To SUNDAY
             gridSchedule.Row = iDay
-            For iCol = 1 To 24
+            For iCol = COL_12AM To COL_11PM
                 gridSchedule.Col = iCol
                 sState = gridSchedule.Text
                 calcState = convertValueToState(sState)
@@ -237,14 +234,14 @@ Partial Friend Class Main_Window
 
         ' process the holiday schedule... since I'm assuming that it is going to come out of the
         ' grid after the weekly schedule... this line does the trick in making this code work
-        iDay = 8
+        iDay = HOLIDAY
         gridSchedule.Row = iDay
         ' Row 8 is the holiday row, and its hours continue after the week: (8 - 1) * 24 = 168, so
         ' holiday hour 0 is stored as start hour 168.
         sHour = (iDay - 1) * 24
         ' ok, now we've initiated the loop..let's start the holiday schedule loop
         sRowContents = ""
-        For iCol = 1 To 24
+        For iCol = COL_12AM To COL_11PM
             gridSchedule.Col = iCol
             sState = gridSchedule.Text
             calcState = convertValueToState(sState)
@@ -276,14 +273,14 @@ Partial Friend Class Main_Window
     ''' them in: DaysOfWeek needs index 8 and HoursOfDay index 24.
     ''' </summary>
     Public Sub InitScheduleData()
-        DaysOfWeek(1) = "Monday"
-        DaysOfWeek(2) = "Tuesday"
-        DaysOfWeek(3) = "Wednesday"
-        DaysOfWeek(4) = "Thursday"
-        DaysOfWeek(5) = "Friday"
-        DaysOfWeek(6) = "Saturday"
-        DaysOfWeek(7) = "Sunday"
-        DaysOfWeek(8) = WKDY_HOLIDAY
+        DaysOfWeek(MONDAY) = WKDY_MONDAY
+        DaysOfWeek(TUESDAY) = WKDY_TUESDAY
+        DaysOfWeek(WEDNESDAY) = WKDY_WEDNESDAY
+        DaysOfWeek(THURSDAY) = WKDY_THURSDAY
+        DaysOfWeek(FRIDAY) = WKDY_FRIDAY
+        DaysOfWeek(SATURDAY) = WKDY_SATURDAY
+        DaysOfWeek(SUNDAY) = WKDY_SUNDAY
+        DaysOfWeek(HOLIDAY) = WKDY_HOLIDAY
 
         HoursOfDay(1) = "12 a"
         HoursOfDay(2) = " 1 a"
@@ -310,9 +307,9 @@ Partial Friend Class Main_Window
         HoursOfDay(23) = "10 p"
         HoursOfDay(24) = "11 p"
 
-        gridSchedule.Row = 0
+        gridSchedule.Row = TITLE_ROW
         Dim cntr As Short
-        For cntr = 1 To 24
+        For cntr = COL_12AM To COL_11PM
             gridSchedule.Col = cntr
             gridSchedule.Text = HoursOfDay(cntr)
             ' Each hour column is 640 twips wide, and alignment 4 centres the text.
@@ -352,15 +349,15 @@ Partial Friend Class Main_Window
         ' Entering the field selects its first 6 characters so that typing overwrites the old
         ' value; the two handlers below do the same with 5 and 3.
         mskinpZoneNumber.SelStart = 0
-        mskinpZoneNumber.SelLength = 6
+        mskinpZoneNumber.SelLength = MAX_ZONENUMBER_LEN
     End Sub
     Private Sub mskinpOPCDeviceAddress_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mskinpOPCDeviceAddress.Enter
         mskinpOPCDeviceAddress.SelStart = 0
-        mskinpOPCDeviceAddress.SelLength = 5
+        mskinpOPCDeviceAddress.SelLength = MAX_DEVICEADDRESS_LEN
     End Sub
     Private Sub mskInstanceNumber_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mskInstanceNumber.Enter
         mskInstanceNumber.SelStart = 0
-        mskInstanceNumber.SelLength = 3
+        mskInstanceNumber.SelLength = MAX_TIMERINSTANCE_LEN
     End Sub
     Private Sub mvCalendar_DateClick(ByVal eventSender As System.Object, ByVal eventArgs As AxMSComCtl2.DMonthViewEvents_DateClickEvent) Handles mvCalendar.DateClick
         gdDateClicked = eventArgs.dateClicked
@@ -371,14 +368,8 @@ Partial Friend Class Main_Window
         Dim rs1 As ADODB.Recordset
         Dim strUser As String
         Dim UserZones As String
-        Dim UserPhone As String
         Dim rowCount As Short
         Dim rowCntr As Short
-        Dim RowProcessed As Boolean
-        Dim ZoneClient As String
-        Dim SensorClient As String
-        Dim SubString As String
-        Dim SubStringArray() As String
         Dim NoUsersFound As String
         Dim GridColors As MSFlexGridLib.FillStyleSettings
         Dim IsAdmin As String

@@ -541,29 +541,27 @@ Partial Friend Class Main_Window
     Private Sub cboManagementState_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboManagementState.SelectedIndexChanged
         If DefInstance.IsInitializing Then Exit Sub
 
-        If cboManagementState.SelectedIndex > -1 Then
+        If cboManagementState.SelectedIndex > NONE_SELECTED Then
             ' ItemData 1 selects the default country and 0 selects Canada. Any other value leaves
             ' the country text as it is.
-            If VB6.GetItemData(cboManagementState, cboManagementState.SelectedIndex) = 1 Then
+            If VB6.GetItemData(cboManagementState, cboManagementState.SelectedIndex) = COUNTRY_USA Then
                 txtManagementCountry.Text = DEFAULT_COUNTRY
             End If
-            If VB6.GetItemData(cboManagementState, cboManagementState.SelectedIndex) = 0 Then
+            If VB6.GetItemData(cboManagementState, cboManagementState.SelectedIndex) = COUNTRY_CANADA Then
                 txtManagementCountry.Text = "Canada"
             End If
         End If
     End Sub
 
     Private Sub cboManagementState_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles cboManagementState.KeyUp
-        Dim KeyCode As Short = eventArgs.KeyCode
-        Dim Shift As Short = eventArgs.KeyData \ &H10000
 
         ' Repeats the SelectedIndexChanged logic so keyboard selection also updates the country.
         ' Unlike that handler, it does not check IsInitializing.
-        If cboManagementState.SelectedIndex > -1 Then
-            If VB6.GetItemData(cboManagementState, cboManagementState.SelectedIndex) = 1 Then
+        If cboManagementState.SelectedIndex > NONE_SELECTED Then
+            If VB6.GetItemData(cboManagementState, cboManagementState.SelectedIndex) = COUNTRY_USA Then
                 txtManagementCountry.Text = DEFAULT_COUNTRY
             End If
-            If VB6.GetItemData(cboManagementState, cboManagementState.SelectedIndex) = 0 Then
+            If VB6.GetItemData(cboManagementState, cboManagementState.SelectedIndex) = COUNTRY_CANADA Then
                 txtManagementCountry.Text = "Canada"
             End If
         End If

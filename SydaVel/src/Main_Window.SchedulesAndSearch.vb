@@ -423,11 +423,8 @@ Partial Friend Class Main_Window
     End Sub
 
     Private Sub cmdFindUser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFindUser.Click
-        Dim sSQL As String
-        Dim Answer As MsgBoxResult
         Dim sPK As String
         Dim bFound As Boolean
-        Dim iIndex As Integer
         Dim iRow As Integer
         Dim iTemp As Integer
 

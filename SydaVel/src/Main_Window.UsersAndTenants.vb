@@ -307,12 +307,12 @@ Partial Friend Class Main_Window
                 'and -1 if neither matches
 
 				If Recordset.Fields("fCountryName").Value = DEFAULT_COUNTRY Then
-					VB6.Support.SetItemData(comboState, i, 1)
-                    VB6.Support.SetItemData(cboManagementState, i, 1)
+					VB6.Support.SetItemData(comboState, i, COUNTRY_USA)
+                    VB6.Support.SetItemData(cboManagementState, i, COUNTRY_USA)
                 Else
                     If Recordset.Fields("fCountryName").Value = "Canada" Then
-                        VB6.Support.SetItemData(comboState, i, 0)
-                        VB6.Support.SetItemData(cboManagementState, i, 0)
+                        VB6.Support.SetItemData(comboState, i, COUNTRY_CANADA)
+                        VB6.Support.SetItemData(cboManagementState, i, COUNTRY_CANADA)
                     Else
                         'Not Canada, not USA
                         VB6.Support.SetItemData(comboState, i, -1)
