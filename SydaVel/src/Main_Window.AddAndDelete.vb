@@ -120,7 +120,6 @@ Partial Friend Class Main_Window
 		Dim rateUnits As String
 		Dim rateType As String
 		
-		Dim iRow As Short
 		Dim sRatePK As String
 		
 		Dim iGridRate As Short
@@ -129,8 +128,6 @@ Partial Friend Class Main_Window
 		Dim rs As Recordset
         
 		
-		
-		iRow = 0
 		
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 		
@@ -183,16 +180,12 @@ cmdAddRate_Click_EXIT:
 		
 		Dim sSQL As String
 		
-		Dim sInfo As String
-		
 		Dim sStatePK As String
 		Dim sAddressPK As String
 		Dim sTenantPK As String
 		Dim sSchedulePK As String
 		
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-		
-		sInfo = ""
 		
 		If comboState.SelectedIndex >= 0 Then
 			sStatePK = StatePKs(comboState.SelectedIndex)
@@ -220,10 +213,6 @@ cmdAddRate_Click_EXIT:
 		
 		
 		Dim iloop As Integer
-		Dim iItems As ListView.SelectedIndexCollection
-		
-		' What were the selected items?
-		iItems = lvZones.SelectedIndices
 		
 		' Build the associations
 		For Each iloop In lvZones.CheckedIndices
@@ -253,7 +242,6 @@ cmdAddTenant_Click_EXIT:
 		Dim sPhoneNumber As String
 		
 		Dim iTenantIndex As Short
-		Dim iError As Short
 		Dim iAdmin As Integer
 		Dim iSU As Integer
 		
@@ -280,7 +268,6 @@ cmdAddTenant_Click_EXIT:
 		
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-        iError = 0 ' Clear last error code
 		
 		' Add user to database
 		Try
@@ -334,7 +321,6 @@ cmdAddTenant_Click_EXIT:
 			
 			sPhoneNumber = Utility.SQL_Encode(Trim(txtPhoneNumber.Text))
 			
-			iError = 1 ' mark SQL as executed
 			sSQL = "INSERT INTO tbl_User(fPK, fFirstName, fLastName, fFullName, fPassword, " & "rTenant,  fLogin, fPhoneNumber, fAccountAdministrator, fSuperUser) " & "VALUES ('" & sUserPK & "','" & Utility.SQL_Encode(txtFirstName.Text) & "','" & Utility.SQL_Encode(txtLastName.Text) & "','" & Utility.SQL_Encode(txtFirstName.Text) & " " & Utility.SQL_Encode(txtLastName.Text) & "','" & Utility.SQL_Encode(DESModule.encryptPassword(sAccessCode)) & "', '" & sTenantPK & "', '" & sLogin & "', '" & sPhoneNumber & "'," & iAdmin & "," & iSU & ")"
 
             rs = activeConn.Execute(sSQL)

@@ -456,14 +456,14 @@ Partial Friend Class Main_Window
         Dim thisCount As Short
 
         'Set column headings and column widths
-        gridRates.set_ColWidth(0, 3800)
-        gridRates.set_ColWidth(1, 1500)
-        gridRates.set_ColWidth(2, 1200)
-        gridRates.set_ColWidth(3, 4500)
-        gridRates.set_ColAlignment(0, MSFlexGridLib.AlignmentSettings.flexAlignRightCenter)
-        gridRates.set_ColAlignment(1, MSFlexGridLib.AlignmentSettings.flexAlignRightCenter)
-        gridRates.set_ColAlignment(2, MSFlexGridLib.AlignmentSettings.flexAlignRightCenter)
-        gridRates.set_ColAlignment(3, MSFlexGridLib.AlignmentSettings.flexAlignRightCenter)
+        gridRates.set_ColWidth(RATES_NAME_COL, 3800)
+        gridRates.set_ColWidth(RATES_RATE_COL, 1500)
+        gridRates.set_ColWidth(RATES_UNITS_COL, 1200)
+        gridRates.set_ColWidth(RATES_TYPE_COL, 4500)
+        gridRates.set_ColAlignment(RATES_NAME_COL, MSFlexGridLib.AlignmentSettings.flexAlignRightCenter)
+        gridRates.set_ColAlignment(RATES_RATE_COL, MSFlexGridLib.AlignmentSettings.flexAlignRightCenter)
+        gridRates.set_ColAlignment(RATES_UNITS_COL, MSFlexGridLib.AlignmentSettings.flexAlignRightCenter)
+        gridRates.set_ColAlignment(RATES_TYPE_COL, MSFlexGridLib.AlignmentSettings.flexAlignRightCenter)
         ' Row 0 is the heading row, which is why rate rows start at 1.
         gridRates.set_TextMatrix(TITLE_ROW, RATES_NAME_COL, "Name")
         gridRates.set_TextMatrix(TITLE_ROW, RATES_RATE_COL, "Billing Rate")

@@ -370,7 +370,6 @@ Partial Friend Class Main_Window
         Dim UserZones As String
         Dim rowCount As Short
         Dim rowCntr As Short
-        Dim NoUsersFound As String
         Dim GridColors As MSFlexGridLib.FillStyleSettings
         Dim IsAdmin As String
         Dim PhoneNumber As String
@@ -379,7 +378,6 @@ Partial Friend Class Main_Window
         Dim exp As Exception
 
         IsAdmin = "No"
-        NoUsersFound = "No"
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         Try
             gridUsers.Redraw = False
@@ -541,8 +539,6 @@ Partial Friend Class Main_Window
         rs = activeConn.Execute("SELECT fWebURL, fLocalURL FROM tbl_Configuration")
         If Not rs.EOF Then
             rs.MoveFirst()
-            Dim sTime As String
-            sTime = ""
             If IsDBNull(rs.Fields("fWebURL").Value) Then
                 WebURL = "http://"
             Else
@@ -579,20 +575,20 @@ Partial Friend Class Main_Window
         VertAlign = txtFirstName.Left
         ' The column fractions add up to 0.87, so the seven columns together take 87% of
         ' FixedWidth.
-        setDimensions(gridUsers, txtFirstName, 0, 0.2, FixedWidth, scrTwips_x, VertAlign, False)
-        setDimensions(gridUsers, txtFirstName, 1, 0.2, FixedWidth, scrTwips_x, VertAlign, False)
-        setDimensions(gridUsers, txtFirstName, 2, 0.1, FixedWidth, scrTwips_x, VertAlign, False)
-        setDimensions(gridUsers, txtFirstName, 3, 0.1, FixedWidth, scrTwips_x, VertAlign, False)
-        setDimensions(gridUsers, txtFirstName, 4, 0.12, FixedWidth, scrTwips_x, VertAlign, False)
-        setDimensions(gridUsers, txtFirstName, 5, 0.075, FixedWidth, scrTwips_x, VertAlign, False)
-        setDimensions(gridUsers, txtFirstName, 6, 0.075, FixedWidth, scrTwips_x, VertAlign, False)
+        setDimensions(gridUsers, txtFirstName, USERS_NAME_COL, 0.2, FixedWidth, scrTwips_x, VertAlign, False)
+        setDimensions(gridUsers, txtFirstName, USERS_TENANT_COL, 0.2, FixedWidth, scrTwips_x, VertAlign, False)
+        setDimensions(gridUsers, txtFirstName, USERS_LOGIN_COL, 0.1, FixedWidth, scrTwips_x, VertAlign, False)
+        setDimensions(gridUsers, txtFirstName, USERS_ACCESSCODE_COL, 0.1, FixedWidth, scrTwips_x, VertAlign, False)
+        setDimensions(gridUsers, txtFirstName, USERS_ZONES_COL, 0.12, FixedWidth, scrTwips_x, VertAlign, False)
+        setDimensions(gridUsers, txtFirstName, USERS_PHONE_NUMBER_COL, 0.075, FixedWidth, scrTwips_x, VertAlign, False)
+        setDimensions(gridUsers, txtFirstName, USERS_ADMIN_COL, 0.075, FixedWidth, scrTwips_x, VertAlign, False)
 
-        gridUsers.set_ColAlignment(0, 1)
-        gridUsers.set_ColAlignment(1, 1)
-        gridUsers.set_ColAlignment(3, 7)
-        gridUsers.set_ColAlignment(4, 1)
-        gridUsers.set_ColAlignment(5, 1)
-        gridUsers.set_ColAlignment(6, 1)
+        gridUsers.set_ColAlignment(USERS_NAME_COL, 1)
+        gridUsers.set_ColAlignment(USERS_TENANT_COL, 1)
+        gridUsers.set_ColAlignment(USERS_ACCESSCODE_COL, 7)
+        gridUsers.set_ColAlignment(USERS_ZONES_COL, 1)
+        gridUsers.set_ColAlignment(USERS_PHONE_NUMBER_COL, 1)
+        gridUsers.set_ColAlignment(USERS_ADMIN_COL, 1)
 
         gridUsers.FixedRows = 1
 

@@ -246,41 +246,41 @@ Partial Friend Class Main_Window
         Dim nextLeft As Integer
 
         nextLeft = txtTenantName.Left
-        setDimensions(gridTenants, txtTenantName, 0, 0.16, tempTenantWidth, twips_x, nextLeft, True)
+        setDimensions(gridTenants, txtTenantName, TENANTS_NAME_COL, 0.16, tempTenantWidth, twips_x, nextLeft, True)
         Dim xLeft As Integer
         xLeft = nextLeft
-        setDimensions(gridTenants, txtStreet1, 1, 0.17, tempTenantWidth, twips_x,
+        setDimensions(gridTenants, txtStreet1, TENANTS_ADDRESSLINE1_COL, 0.17, tempTenantWidth, twips_x,
                       nextLeft, True)
         txtStreet2.Left = txtStreet1.Left
         txtStreet2.Width = txtStreet1.Width
         txtStreet3.Left = txtStreet1.Left
         txtStreet3.Width = txtStreet1.Width
-        setDimensions(gridTenants, txtCity, 2, 0.17, tempTenantWidth, twips_x,
+        setDimensions(gridTenants, txtCity, TENANTS_ADDRESSLINE2_COL, 0.17, tempTenantWidth, twips_x,
                       nextLeft, True)
         comboState.Width = txtCity.Width
         comboState.Left = txtCity.Left
         txtZipCode.Left = txtCity.Left
-        setDimensions(gridTenants, lblCountry, 3, 0.08, tempTenantWidth, twips_x,
+        setDimensions(gridTenants, lblCountry, TENANTS_ADDRESSLINE3_COL, 0.08, tempTenantWidth, twips_x,
                       nextLeft, True)
-        setDimensions(gridTenants, frameZones, 4, 0.14, tempTenantWidth, twips_x,
+        setDimensions(gridTenants, frameZones, TENANTS_ZONES_COL, 0.14, tempTenantWidth, twips_x,
                       nextLeft, True)
         ' Apparently, pixel size differs.
         If frameZones.Width > lvZones.Width Then
             lvZones.Width = frameZones.Width
         End If
         nextLeft = nextLeft + 6
-        setDimensions(gridTenants, comboTenantSchedule, 5, 0.12, tempTenantWidth, twips_x,
+        setDimensions(gridTenants, comboTenantSchedule, TENANTS_SCHEDULE_COL, 0.12, tempTenantWidth, twips_x,
                       nextLeft, True)
-        setDimensions(gridTenants, comboTenantContact, 6, 0.12, tempTenantWidth, twips_x,
+        setDimensions(gridTenants, comboTenantContact, TENANTS_CONTACT_COL, 0.12, tempTenantWidth, twips_x,
                       nextLeft, True)
 
-        gridTenants.set_ColAlignment(0, 1)
-		gridTenants.set_ColAlignment(1, 1)
-		gridTenants.set_ColAlignment(2, 1)
-		gridTenants.set_ColAlignment(3, 1)
-		gridTenants.set_ColAlignment(4, 7)
-		gridTenants.set_ColAlignment(5, 7)
-		gridTenants.set_ColAlignment(6, 7)
+        gridTenants.set_ColAlignment(TENANTS_NAME_COL, 1)
+		gridTenants.set_ColAlignment(TENANTS_ADDRESSLINE1_COL, 1)
+		gridTenants.set_ColAlignment(TENANTS_ADDRESSLINE2_COL, 1)
+		gridTenants.set_ColAlignment(TENANTS_ADDRESSLINE3_COL, 1)
+		gridTenants.set_ColAlignment(TENANTS_ZONES_COL, 7)
+		gridTenants.set_ColAlignment(TENANTS_SCHEDULE_COL, 7)
+		gridTenants.set_ColAlignment(TENANTS_CONTACT_COL, 7)
 
 		gridTenants.set_TextMatrix(TITLE_ROW, TENANTS_NAME_COL, "Tenant Name")
 		gridTenants.set_TextMatrix(TITLE_ROW, TENANTS_ADDRESSLINE1_COL, "Street Address")

@@ -319,16 +319,16 @@ Partial Friend Class Main_Window
         ' Each call sizes one grid column and places its edit control right after the previous
         ' control. The calls must stay in column order for the fields to line up under their
         ' columns.
-        setDimensions(gridZones, mskinpZoneNumber, 0, 0.04, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
-        setDimensions(gridZones, txtZoneName, 1, 0.14, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
-        setDimensions(gridZones, txtOPCTagName, 2, 0.06, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
-        setDimensions(gridZones, mskinpOPCDeviceAddress, 3, 0.04, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
-        setDimensions(gridZones, mskInstanceNumber, 4, 0.04, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
-        setDimensions(gridZones, comboObjectType, 5, 0.05, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
-        setDimensions(gridZones, comboAttribute, 6, 0.08, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
-        setDimensions(gridZones, comboRate, 7, 0.08, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
-        setDimensions(gridZones, lblBillingRate, 8, 0.07, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
-        setDimensions(gridZones, lblZoneTenantName, 9, 0.14, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
+        setDimensions(gridZones, mskinpZoneNumber, ZoneGridColumns.ZoneColumn, 0.04, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
+        setDimensions(gridZones, txtZoneName, ZoneGridColumns.ZoneNameColumn, 0.14, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
+        setDimensions(gridZones, txtOPCTagName, ZoneGridColumns.OPCColumn, 0.06, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
+        setDimensions(gridZones, mskinpOPCDeviceAddress, ZoneGridColumns.DeviceColumn, 0.04, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
+        setDimensions(gridZones, mskInstanceNumber, ZoneGridColumns.InstanceNumberColumn, 0.04, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
+        setDimensions(gridZones, comboObjectType, ZoneGridColumns.TypeColumn, 0.05, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
+        setDimensions(gridZones, comboAttribute, ZoneGridColumns.AttributeColumn, 0.08, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
+        setDimensions(gridZones, comboRate, ZoneGridColumns.RateColumn, 0.08, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
+        setDimensions(gridZones, lblBillingRate, ZoneGridColumns.UnitsColumn, 0.07, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
+        setDimensions(gridZones, lblZoneTenantName, ZoneGridColumns.TenantColumn, 0.14, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
 
 
         ' The check box sits 20 pixels past the end of the tenant label, and the 6-pixel step then
@@ -339,8 +339,8 @@ Partial Friend Class Main_Window
 
         ' Both calls size a grid column. BACDevType ends up with the width of column 11, placed
         ' after the width of column 10.
-        setDimensions(gridZones, BACDevType, 10, 0.04, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
-        setDimensions(gridZones, BACDevType, 11, 0.11, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
+        setDimensions(gridZones, BACDevType, ZoneGridColumns.BACnetFlagColumn, 0.04, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
+        setDimensions(gridZones, BACDevType, ZoneGridColumns.BACnetDeviceColumn, 0.11, iFormWidth, iMainLabelWidth, iTempLeftPos, True)
 
         ' MSFlexGrid alignment 7 is right-centre and 4 is centre-centre, the latter used for the
         ' BACnet flag column.
