@@ -198,14 +198,14 @@ Partial Friend Class Main_Window
 
             'Max Minutes
             If IsDBNull(setup_rs.Fields("fMAXRequestMinutes").Value) Then
-                cboMaxMins.SelectedValue = "0"
+                cboMaxMins.SelectedValue = DEFAULT_MAX_MINUTES
             Else
                 cboMaxMins.SelectedIndex = FindComboIndex(cboMaxMins, CInt(setup_rs.Fields("fMAXRequestMinutes").Value).ToString())
             End If
 
             'Min Hours
             If IsDBNull(setup_rs.Fields("fMINRequestHours").Value) Then
-                cboMinHours.SelectedValue = "0"
+                cboMinHours.SelectedValue = DEFAULT_MIN_HOURS
             Else
                 cboMinHours.SelectedIndex = FindComboIndex(cboMinHours, CInt(setup_rs.Fields("fMINRequestHours").Value).ToString())
             End If

@@ -2253,7 +2253,7 @@ Partial Friend Class Main_Window
         'cboMinMinutes
         '
         Me.cboMinMinutes.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cboMinMinutes.Items.AddRange(New Object() {"0", "5", Me.DEFAULT_MAX_HOURS, "15", "20", "25", Me.DEFAULT_MIN_MINUTES, "35", "40", "45", "50", "55"})
+        Me.cboMinMinutes.Items.AddRange(New Object() {"0", "5", "10", "15", "20", "25", "30", "35", "40", "45", "50", "55"})
         Me.cboMinMinutes.Location = New System.Drawing.Point(587, 204)
         Me.cboMinMinutes.Name = "cboMinMinutes"
         Me.cboMinMinutes.Size = New System.Drawing.Size(65, 27)
@@ -2262,7 +2262,7 @@ Partial Friend Class Main_Window
         'cboMinHours
         '
         Me.cboMinHours.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cboMinHours.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9", Me.DEFAULT_MAX_HOURS, "12", "18", "24"})
+        Me.cboMinHours.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "12", "18", "24"})
         Me.cboMinHours.Location = New System.Drawing.Point(493, 204)
         Me.cboMinHours.Name = "cboMinHours"
         Me.cboMinHours.Size = New System.Drawing.Size(65, 27)
@@ -2327,7 +2327,7 @@ Partial Friend Class Main_Window
         'cboMaxMins
         '
         Me.cboMaxMins.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cboMaxMins.Items.AddRange(New Object() {"0", "5", Me.DEFAULT_MAX_HOURS, "15", "20", "25", Me.DEFAULT_MIN_MINUTES, "35", "40", "45", "50", "55"})
+        Me.cboMaxMins.Items.AddRange(New Object() {"0", "5", "10", "15", "20", "25", "30", "35", "40", "45", "50", "55"})
         Me.cboMaxMins.Location = New System.Drawing.Point(313, 204)
         Me.cboMaxMins.Name = "cboMaxMins"
         Me.cboMaxMins.Size = New System.Drawing.Size(65, 27)
@@ -2350,7 +2350,7 @@ Partial Friend Class Main_Window
         'cboMaxHours
         '
         Me.cboMaxHours.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cboMaxHours.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9", Me.DEFAULT_MAX_HOURS, "12", "18", "24", "36", "48", "72", "96", "168"})
+        Me.cboMaxHours.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "12", "18", "24", "36", "48", "72", "96", "168"})
         Me.cboMaxHours.Location = New System.Drawing.Point(220, 204)
         Me.cboMaxHours.Name = "cboMaxHours"
         Me.cboMaxHours.Size = New System.Drawing.Size(64, 27)
@@ -2382,7 +2382,7 @@ Partial Friend Class Main_Window
         'cboSessionTimeout
         '
         Me.cboSessionTimeout.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cboSessionTimeout.Items.AddRange(New Object() {"3", "4", "5", "6", "7", "8", "9", Me.DEFAULT_MAX_HOURS, "15", "20", Me.DEFAULT_MIN_MINUTES, "45", "60"})
+        Me.cboSessionTimeout.Items.AddRange(New Object() {"3", "4", "5", "6", "7", "8", "9", "10", "15", "20", "30", "45", "60"})
         Me.cboSessionTimeout.Location = New System.Drawing.Point(312, 170)
         Me.cboSessionTimeout.Name = "cboSessionTimeout"
         Me.cboSessionTimeout.Size = New System.Drawing.Size(113, 27)

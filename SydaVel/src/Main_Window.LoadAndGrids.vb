@@ -522,7 +522,7 @@ Partial Friend Class Main_Window
             Loop
             getUserZones = UserZones
         Else
-            getUserZones = NO_ATTRIBUTE
+            getUserZones = "none"
         End If
         rs.Close()
     End Function

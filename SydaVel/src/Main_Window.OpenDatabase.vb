@@ -145,10 +145,9 @@ Partial Friend Class Main_Window
                     ' One key is used for both the new address row and the configuration's
                     ' reference to it, so the two must come from this single call.
                     Dim streetKey As String = CreatePrimaryKey(TBL_ADDRESS)
-                    Dim stateKey As String = PK_CALIFORNIA
                     ' Street and city are set to single spaces as placeholders.
                     activeConn.Execute("INSERT INTO tbl_Address(fPK, fStreet, fCity, rState_Province, fDescription) " &
-                                       " VALUES ('" & streetKey & "', ' ', ' ', '" & stateKey & "', 'Mailing Address')")
+                                       " VALUES ('" & streetKey & "', ' ', ' ', '" & PK_CALIFORNIA & "', 'Mailing Address')")
                     activeConn.Execute("ALTER TABLE tbl_Pending_Overrides ADD fOverrideType INTEGER")
                     activeConn.Execute("UPDATE tbl_Configuration SET rManagementCompanyAddress = '" & streetKey & "', fDatabaseVersion = '1.07'")
 

@@ -88,7 +88,7 @@ Partial Friend Class Main_Window
 
 		' The case values are tab indexes, not their order in this list.
 		Select Case tabsMain.SelectedIndex
-			Case 1 ' User Management Tab
+			Case USER_TAB ' User Management Tab
                 ReadUsers_FromDB()
                 ' This relative path is resolved against the current working directory.
                 If File.Exists("IntroLetter.txt") Then
@@ -98,24 +98,24 @@ Partial Friend Class Main_Window
                 End If
                 ' A single space marks contact details that have not been loaded yet. Only then
                 ' are they fetched.
-                If ManagementEmail = " " Then
+                If ManagementEmail = UNINIT_FLAG Then
                     getContactInfo(ManagementEmail, ManagementPhone, WebsiteURL)
                 End If
-            Case 0 ' Tenant Tab
+            Case TENANT_TAB ' Tenant Tab
                 ReadTenants_FromDB()
-            Case 3 ' Tenant Schedules Tab
+            Case SCHEDULE_TAB ' Tenant Schedules Tab
                 ReadSchedules_FromDB(1)
-            Case 2 'Zone Tab
+            Case ZONE_TAB 'Zone Tab
                 ReadZones_FromDB(-1)
-            Case 5 ' Holidays Tab
+            Case HOLIDAY_TAB ' Holidays Tab
                 ReadHolidays_FromDB()
-            Case 4 'rates tab
+            Case RATE_TAB 'rates tab
                 ReadRates_fromDB()
-            Case 6 ' System Configuration
+            Case ADVANCED_TAB ' System Configuration
                 ReadConfigurationData_fromDB()
-            Case 7 ' DB Maintenance
+            Case DBMAINT_TAB ' DB Maintenance
                 Read_DBMaint_Data_fromDB()
-            Case 8 ' Exit
+            Case EXIT_TAB ' Exit
                 End 'to prevent runtime error form being thrown after desired back-up performed and user selects another tab
         End Select
 

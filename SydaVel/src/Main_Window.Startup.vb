@@ -49,10 +49,10 @@ Partial Friend Class Main_Window
 	'A zone object that will hold all the active zones of a tenant
 	Dim cTenantZones As New Collection
 	Private WelcomeIntroText As String = "" ' text to be read by IVR application
-	Private ManagementEmail As String = " "
-	Private ManagementPhone As String = " "
-	Private WebsiteURL As String = " "
-	Private LocalURL As String = " "
+	Private ManagementEmail As String = UNINIT_FLAG
+	Private ManagementPhone As String = UNINIT_FLAG
+	Private WebsiteURL As String = UNINIT_FLAG
+	Private LocalURL As String = UNINIT_FLAG
 	Private bUsingPhoneInterface As Boolean = False
 	Private bUsingWebInterface As Boolean = False
 	Private ShownUserPassword As String = "" 'the password ShowUser read for the selected user

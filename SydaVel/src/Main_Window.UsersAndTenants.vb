@@ -14,7 +14,7 @@ Partial Friend Class Main_Window
 		Dim rs As ADODB.Recordset
 		Dim i As Short
 		
-		rs = activeConn.Execute("SELECT tbl_Zone.fZoneNumber, tbl_Zone.fPK FROM rel_Tenants_to_Zones INNER JOIN tbl_Zone ON rel_Tenants_to_Zones.rZone = tbl_Zone.fPK WHERE rel_Tenants_to_Zones.rTenant = '" & EscapeSqlText(TenantPK) & "' AND tbl_Zone.fDeleted = " & 0 & " ORDER BY fZoneNumber ASC")
+		rs = activeConn.Execute("SELECT tbl_Zone.fZoneNumber, tbl_Zone.fPK FROM rel_Tenants_to_Zones INNER JOIN tbl_Zone ON rel_Tenants_to_Zones.rZone = tbl_Zone.fPK WHERE rel_Tenants_to_Zones.rTenant = '" & EscapeSqlText(TenantPK) & "' AND tbl_Zone.fDeleted = " & ActiveDeletedVal & " ORDER BY fZoneNumber ASC")
         aListBox.Items.Clear()
 		If Not rs.EOF Then
 			rs.MoveFirst()
@@ -53,23 +53,23 @@ Partial Friend Class Main_Window
 		End If
 		
 		Select Case tabsMain.SelectedIndex
-			Case 1
+			Case USER_TAB
 				ReadUsers_FromDB()
-			Case 0
+			Case TENANT_TAB
                 ReadTenants_FromDB()
-			Case 3
+			Case SCHEDULE_TAB
 				ReadSchedules_FromDB(1)
-			Case 2
+			Case ZONE_TAB
 				ReadZones_FromDB(-1)
-			Case 5
+			Case HOLIDAY_TAB
 				ReadHolidays_FromDB()
-			Case 4
+			Case RATE_TAB
 				ReadRates_fromDB()
-            Case 6
+            Case ADVANCED_TAB
                 ReadConfigurationData_fromDB()
-            Case 7
+            Case DBMAINT_TAB
                 Read_DBMaint_Data_fromDB()
-			Case 8
+			Case EXIT_TAB
 				'old tab control
 		End Select
 		
@@ -160,7 +160,7 @@ Partial Friend Class Main_Window
 		Dim rZones As ADODB.Recordset
 		Dim i, j As Short
 		'find all the zones the user is to able to access as indicated by the relational table
-        rZones = activeConn.Execute("SELECT tbl_Zone.fZoneNumber FROM rel_Users_to_Zones INNER JOIN tbl_Zone ON rel_Users_to_Zones.rZone = tbl_Zone.fPK WHERE rel_Users_to_Zones.rUser = '" & EscapeSqlText(UserPK) & "' " & " AND tbl_Zone.fDeleted = " & 0 & " ORDER BY fZoneNumber ASC")
+        rZones = activeConn.Execute("SELECT tbl_Zone.fZoneNumber FROM rel_Users_to_Zones INNER JOIN tbl_Zone ON rel_Users_to_Zones.rZone = tbl_Zone.fPK WHERE rel_Users_to_Zones.rUser = '" & EscapeSqlText(UserPK) & "' " & " AND tbl_Zone.fDeleted = " & ActiveDeletedVal & " ORDER BY fZoneNumber ASC")
 
         If Not rZones.EOF Then
 			rZones.MoveFirst()
@@ -341,7 +341,7 @@ Partial Friend Class Main_Window
 		Dim rFacZones As ADODB.Recordset 'named this var so no name conflict at module-levels
 		Dim sZones As String
 		'find all the zones the tenant has as indicated by the relational table
-		rFacZones = activeConn.Execute("SELECT tbl_Zone.fZoneNumber, fZoneMultiplier FROM rel_Tenants_to_Zones INNER JOIN tbl_Zone ON rel_Tenants_to_Zones.rZone = tbl_Zone.fPK WHERE rel_Tenants_to_Zones.rTenant = '" & EscapeSqlText(TenantPK) & "' AND tbl_Zone.fDeleted = " & 0 & " ORDER BY fZoneNumber ASC")
+		rFacZones = activeConn.Execute("SELECT tbl_Zone.fZoneNumber, fZoneMultiplier FROM rel_Tenants_to_Zones INNER JOIN tbl_Zone ON rel_Tenants_to_Zones.rZone = tbl_Zone.fPK WHERE rel_Tenants_to_Zones.rTenant = '" & EscapeSqlText(TenantPK) & "' AND tbl_Zone.fDeleted = " & ActiveDeletedVal & " ORDER BY fZoneNumber ASC")
 		If bFillCollection Then
             ClearCollection(colTenantZones)
 		End If
@@ -362,7 +362,7 @@ Partial Friend Class Main_Window
 			Loop 
 			getTenantZones = sZones
 		Else
-			getTenantZones = NO_ATTRIBUTE
+			getTenantZones = "none"
 		End If
 		rFacZones.Close()
         rFacZones = Nothing
@@ -409,9 +409,9 @@ Partial Friend Class Main_Window
 
 			'UPGRADE_WARNING: Use of Null/IsNull() detected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="2EED02CB-5C0E-4DC1-AE94-4FAA3A30F51A"'
 			If IsDBNull(Recordset.Fields("fZip_PostalCode").Value) Then
-                sCityStateZip = sCityStateZip & NON_BILLABLE_SYMBOL & "xxxxx"
+                sCityStateZip = sCityStateZip & "  " & "xxxxx"
 			Else
-				sCityStateZip = sCityStateZip & NON_BILLABLE_SYMBOL & Recordset.Fields("fZip_PostalCode").Value
+				sCityStateZip = sCityStateZip & "  " & Recordset.Fields("fZip_PostalCode").Value
 			End If
 
 
