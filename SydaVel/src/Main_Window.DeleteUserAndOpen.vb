@@ -9,7 +9,6 @@ Imports AxMSComCtl2
 Partial Friend Class Main_Window
 	Inherits System.Windows.Forms.Form
 #Region "MainDBGrid and EditRoutines"
-	Private staticShortValue As Short
 	
 	Private Sub cmdDeleteUser_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdDeleteUser.Click
 		Dim showMsg As Short = 0

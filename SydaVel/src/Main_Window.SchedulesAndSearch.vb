@@ -74,8 +74,6 @@ Partial Friend Class Main_Window
 	End Sub
 	
     Private Sub tabsMain_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tabsMain.Click
-        Static iPrevIndex As Short = tabsMain.SelectedIndex
-
         Dim sAssertion As String = ""
         ' The evaluation period is checked on every tab click. When it has expired, the message is
         ' shown and the process ends.
@@ -119,7 +117,6 @@ Partial Friend Class Main_Window
                 End 'to prevent runtime error form being thrown after desired back-up performed and user selects another tab
         End Select
 
-        iPrevIndex = tabsMain.SelectedIndex
     End Sub
 	
 	Private Sub cmdClearRateInputs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClearRateInputs.Click

@@ -110,7 +110,6 @@ Partial Friend Class Main_Window
 		
 		Dim sqlStr As String
 		Dim theRecordset As ADODB.Recordset
-		Dim row As Short
 		Dim theTenantPK As String
 		
 		' theGridRow must be a data row filled by ReadTenants_FromDB; row 0 has no key.
@@ -119,7 +118,6 @@ Partial Friend Class Main_Window
 		' Single quotes are doubled so the key stays inside the SQL string literal.
 		sqlStr = "SELECT tbl_Tenant.fName, tbl_Tenant.fPK AS TenantPK, tbl_Tenant.rBillingContact, tbl_User.fFullName AS BillingContact, tbl_Tenant.rMailingAddress, rSchedule" & " FROM tbl_Tenant" & " LEFT OUTER JOIN tbl_User" & " ON tbl_Tenant.rBillingContact = tbl_User.fPK" & " WHERE tbl_Tenant.fPK = '" & Replace(theTenantPK, "'", "''") & "'"
 		theRecordset = activeConn.Execute(sqlStr)
-		row = 1
 		
 		If theRecordset.EOF = False Then
 			theRecordset.MoveFirst()
@@ -203,13 +201,11 @@ Partial Friend Class Main_Window
 		index = 0
 		' Stays -1 when the billing contact is not in the returned rows, so no contact ends up
 		' selected.
-		billingContactComboIndex = -1
+		billingContactComboIndex = NONE_SELECTED
 		
 		If theRecordset.EOF = False Then
 			theRecordset.MoveFirst()
 			
-			Dim i As Short
-			i = 0
 			Do Until theRecordset.EOF
 				ReDim Preserve TenantContactPKs(index + 1)
 				TenantContactPKs(index) = theRecordset.Fields.Item("fPK").Value
@@ -220,7 +216,6 @@ Partial Friend Class Main_Window
 				comboTenantContact.Items.Add(theRecordset.Fields.Item("fFullName").Value)
 				
 				theRecordset.MoveNext()
-				i = i + 1
 				index = index + 1
 			Loop 
 		End If
@@ -231,7 +226,7 @@ Partial Friend Class Main_Window
 	
 	Function FindComboIndex(ByRef aCombo As System.Windows.Forms.ComboBox, ByVal MatchCode As String) As Integer
 		' Returns the first exact match, or -1 when no item matches.
-		FindComboIndex = -1
+		FindComboIndex = NONE_SELECTED
 		Dim i As Short
 		For i = 0 To aCombo.Items.Count - 1
 			If VB6.GetItemString(aCombo, i) = MatchCode Then
@@ -314,10 +309,10 @@ Partial Friend Class Main_Window
 		sqlStr = "DELETE FROM rel_Tenants_to_Zones WHERE rTenant = '" & Replace(TenantPK, "'", "''") & "'"
 		Call activeConn.Execute(sqlStr)
 		
-		For Each crectangle As Short In theListView.CheckedIndices
+		For Each checkedIndex As Short In theListView.CheckedIndices
 			' Converts the 0-based ListView index to the 1-based TenantZonePKs slot. For example,
 			' checked item 0 stores TenantZonePKs(1).
-			c = crectangle + 1
+			c = checkedIndex + 1
 			sqlStr = "INSERT INTO rel_Tenants_to_Zones(rTenant, rZone) VALUES ('" & Replace(TenantPK, "'", "''") & "','" & Replace(TenantZonePKs(c), "'", "''") & "')"
 			Call activeConn.Execute(sqlStr)
 		Next 

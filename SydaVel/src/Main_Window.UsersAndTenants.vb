@@ -46,8 +46,6 @@ Partial Friend Class Main_Window
 	Private Sub tabsMain_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tabsMain.SelectedIndexChanged
 		'this is the old machinery that says what gets updated when you click a tab - but not the
 		'main place where I want to force updates of key lists - that is newtabcontrol
-		Static iLastSelection As Short = tabsMain.SelectedIndex
-
 		If DefInstance.IsInitializing Then
 			Exit Sub
 		End If
@@ -72,8 +70,6 @@ Partial Friend Class Main_Window
 			Case EXIT_TAB
 				'old tab control
 		End Select
-		
-		iLastSelection = tabsMain.SelectedIndex
 	End Sub
 	
 	Public Sub UpdateControlsEnabled_byTenantPick()

@@ -12,11 +12,6 @@ Partial Friend Class Main_Window
     Inherits System.Windows.Forms.Form
 
 
-
-
-    Private mShortValue As Short
-
-
     Public Sub ReadZones_FromDB(ByVal SelectedZoneNumber As Integer)
         Dim iZoneNumber As Integer
         Dim rs_Zones As Recordset
@@ -28,8 +23,6 @@ Partial Friend Class Main_Window
         Dim sZoneRow As String
         Dim sFlags As String
         Dim sInstance As String
-        Dim isBACnetBox As Boolean
-        Dim NoInstance As Boolean
 
         iSelectedRow = -1
 
@@ -54,7 +47,7 @@ Partial Friend Class Main_Window
                 "LEFT JOIN tbl_BillingRate ON tbl_Zone.rRate = tbl_BillingRate.fPK) " & _
                 "LEFT JOIN tbl_BACnetDevices ON tbl_Zone.fBACnetDeviceCode = tbl_BACnetDevices.fCode) " & _
                 "LEFT JOIN tbl_BillingUnits ON tbl_BillingRate.rUnits = tbl_BillingUnits.fPK " & _
-                "WHERE tbl_Zone.fDeleted = " & CStr(0) & _
+                "WHERE tbl_Zone.fDeleted = " & CStr(ActiveDeletedVal) & _
                 " ORDER BY fZoneNumber ASC"
 
 
@@ -65,8 +58,6 @@ Partial Friend Class Main_Window
             iCount = 1
             sTenants = ""
             sZoneRow = ""
-            isBACnetBox = False
-            NoInstance = False
 
             If Not rs_Zones.EOF Then
 
@@ -103,10 +94,7 @@ Partial Friend Class Main_Window
                     End If
 
 
-                    isBACnetBox = False
-
-                    ' The shading loop below matches on the "bacnet" text in the flag column, so
-                    ' both literals must stay the same.
+                    ' The shading loop below matches the flag column against BACNET_TEXT_FLAG.
                     sFlags = " "
 
                     sInstance = CStr(rs_Zones.Fields("fInstanceNumber").Value)
@@ -117,16 +105,13 @@ Partial Friend Class Main_Window
                     If rs_Zones.Fields("fBACnet").Value <> 0 Then
                         'zone is a BACnet device.
 
-                        sFlags = "bacnet"
-
-                        isBACnetBox = True
+                        sFlags = BACNET_TEXT_FLAG
 
                         'if the zone is an ASIC1 Device then there will be no instance number
                         'inserted into the zone string.
 
                         If isASIC1Device(rs_Zones.Fields("fBACnetDeviceCode").Value) Then
                             sInstance = ""
-                            NoInstance = True
                         End If
 
                     End If
