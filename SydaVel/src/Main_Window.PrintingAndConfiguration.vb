@@ -150,19 +150,16 @@ Partial Friend Class Main_Window
     End Sub
     'End code to print cards
     Public Sub MakeRowVisible(ByVal rowNumber As Integer)
-        Dim rowDifference As Short
         Dim oldTopRow As Integer
-
-        rowDifference = CShort(Math.Min(gridUsers.Rows - rowNumber, 10))
 
         oldTopRow = gridUsers.TopRow
 
         ' The grid scrolls only when the row lies above the top row, or more than 10 rows below
         ' it. Example: with top row 5, row 12 causes no scroll, while row 20 makes 20 the top row.
         If oldTopRow > rowNumber Then
-            gridUsers.TopRow = CInt(rowNumber)
+            gridUsers.TopRow = rowNumber
         ElseIf oldTopRow < rowNumber - 10 Then
-            gridUsers.TopRow = CInt(rowNumber)
+            gridUsers.TopRow = rowNumber
         End If
     End Sub
 
@@ -191,7 +188,7 @@ Partial Friend Class Main_Window
                 sql = "SELECT tbl_User.fPK as UserPK FROM tbl_User WHERE tbl_User.fPK IN " & _
                       "(SELECT tbl_User.fPK FROM ((tbl_User INNER JOIN rel_Users_to_Zones ON tbl_User.fPK = rel_Users_to_Zones.rUser) INNER JOIN tbl_Tenant ON tbl_User.rTenant = tbl_Tenant.fPK) " & _
                       "INNER JOIN tbl_Zone ON tbl_Zone.fPK = rel_Users_to_Zones.rZone ORDER BY tbl_Tenant.fName) " & _
-                      "AND tbl_User.fDeleted = " & 0 & " AND tbl_User.fIndirectLogin = " & 0
+                      "AND tbl_User.fDeleted = " & ActiveDeletedVal & " AND tbl_User.fIndirectLogin = " & BOOL_DB_NO
                 rsUser = activeConn.Execute(sql)
                 If rsUser.EOF Then
                     rsUser.Close()
@@ -230,8 +227,6 @@ Partial Friend Class Main_Window
                     Print_User_Card(sw, rsPrintZone, CStr(rsPrintZone.Fields("TenantName").Value), puserLetter, chkIncludeRates.Checked)
                     sw.Close()
                     rsPrintZone.Close()
-
-                    Dim use_international_date_format As Boolean = False
 
                     rsUser.MoveNext()
 
@@ -277,7 +272,7 @@ Partial Friend Class Main_Window
         Dim ManagementAddressPK As String = ""
         Dim SQLcmd As String
         Dim strMasterTenantPK As String = ""
-        Dim SessionTimeout As Integer = 5
+        Dim SessionTimeout As Integer = CInt(DEFAULT_SESSION_TIMEOUT)
         Dim sValidatedInstallFolder As String = ""
 
         Try
@@ -314,42 +309,40 @@ Partial Friend Class Main_Window
             End If
             rsPhone.Close()
             'Session timeout
-            Dim sessionTimeoutValue As Integer = 5
             Try
                 ' Text that is not a number makes CInt throw InvalidCastException, and the timeout
                 ' then stays at 5.
-                sessionTimeoutValue = CInt(cboSessionTimeout.Text)
+                SessionTimeout = CInt(cboSessionTimeout.Text)
             Catch ex As Exception
-                sessionTimeoutValue = 5
+                SessionTimeout = CInt(DEFAULT_SESSION_TIMEOUT)
             End Try
-            SessionTimeout = sessionTimeoutValue
 
             'MAX Hours
-            If cboMaxHours.SelectedIndex > -1 Then
+            If cboMaxHours.SelectedIndex > NONE_SELECTED Then
                 maxHrs = CInt(cboMaxHours.Items(cboMaxHours.SelectedIndex))
             Else
                 maxHrs = CInt(DEFAULT_MAX_HOURS)
             End If
             'MIN Hours
-            If cboMinHours.SelectedIndex > -1 Then
+            If cboMinHours.SelectedIndex > NONE_SELECTED Then
                 minHrs = CInt(cboMinHours.Items(cboMinHours.SelectedIndex))
             Else
-                minHrs = CInt("0")
+                minHrs = CInt(DEFAULT_MIN_HOURS)
             End If
             'Max Minutes
-            If cboMaxMins.SelectedIndex > -1 Then
+            If cboMaxMins.SelectedIndex > NONE_SELECTED Then
                 maxMins = CInt(cboMaxMins.Items(cboMaxMins.SelectedIndex))
             Else
-                maxMins = CInt("0")
+                maxMins = CInt(DEFAULT_MAX_MINUTES)
             End If
             'Min Minutes
-            If cboMinMinutes.SelectedIndex > -1 Then
+            If cboMinMinutes.SelectedIndex > NONE_SELECTED Then
                 minMins = CInt(cboMinMinutes.Items(cboMinMinutes.SelectedIndex))
             Else
                 minMins = CInt(DEFAULT_MIN_MINUTES)
             End If
 
-            If comboMasterTenant.SelectedIndex > -1 Then
+            If comboMasterTenant.SelectedIndex > NONE_SELECTED Then
                 ' TenantPKs is offset by one from the combo, with entry 1 for item 0. StatePKs
                 ' above uses the combo index directly.
                 strMasterTenantPK = TenantPKs(comboMasterTenant.SelectedIndex + 1)
@@ -382,7 +375,7 @@ Partial Friend Class Main_Window
             If chkUseNewInvoicing.Checked Then
                 ' Stored as -1 rather than 1 because -1 is the True value used by VB and Access
                 ' boolean columns.
-                UseNewInvoiceCalculator = -1
+                UseNewInvoiceCalculator = BOOL_DB_YES
             End If
 
             'sql writing config table

@@ -216,8 +216,8 @@ Partial Friend Class Main_Window
             gridSchedule.Redraw = False
 
             'initialize row 8 of schedule array
-            iDay = 8
-            For iHour = 1 To 24
+            iDay = HOLIDAY
+            For iHour = COL_12AM To COL_11PM
                 ScheduleGridCells(iDay, iHour) = BILLABLE_SYMBOL
             Next
 
@@ -229,7 +229,7 @@ Partial Friend Class Main_Window
             If rsSchedule_Segments.EOF = False Then
                 rsSchedule_Segments.MoveFirst()
                 iStartHour = 0
-                sStartState = "2290897FF2B94B8795EB"
+                sStartState = UNOCC_PK
                 ' Segments arrive sorted by start hour, so each one overwrites the rest of the
                 ' week from its own start. A state therefore holds until the next segment begins.
                 Do While rsSchedule_Segments.EOF = False
@@ -240,25 +240,25 @@ Partial Friend Class Main_Window
                     iDayOfWeek = (rsSchedule_Segments.Fields("fStartHour").Value - iHourOfDay) / 24 + 1
                     ' A start hour of 168 or more gives day 8. The loop stops on that record
                     ' without moving past it, so the second loop picks up from the same record.
-                    If (iDayOfWeek >= 8) Then
+                    If (iDayOfWeek >= HOLIDAY) Then
                         bHoursWasGreater24 = True
                         Exit Do
                     End If
                     ' Only segments with this state key are shown with BILLABLE_SYMBOL. Any other
                     ' state shows NON_BILLABLE_SYMBOL.
-                    If (rsSchedule_Segments.Fields("rScheduleState").Value = "2290897FF2B94B8795EB") Then
+                    If (rsSchedule_Segments.Fields("rScheduleState").Value = UNOCC_PK) Then
                         sThisState = BILLABLE_SYMBOL
                     Else
                         sThisState = NON_BILLABLE_SYMBOL
                     End If
 
                     'enter rest of hours the first day
-                    For iHour = iHourOfDay + 1 To 24
+                    For iHour = iHourOfDay + 1 To COL_11PM
                         ScheduleGridCells(iDayOfWeek, iHour) = sThisState
                     Next
                     'enter the hours for rest of week
-                    For iDay = iDayOfWeek + 1 To 7
-                        For iHour = 1 To 24
+                    For iDay = iDayOfWeek + 1 To SUNDAY
+                        For iHour = COL_12AM To COL_11PM
                             ScheduleGridCells(iDay, iHour) = sThisState
                         Next
                     Next
@@ -269,20 +269,20 @@ Partial Friend Class Main_Window
 
             'bug#300
             If bHoursWasGreater24 = True Then
-                iDay = 8
+                iDay = HOLIDAY
                 ' Every remaining segment goes only into row 8, placed by hour of day. For
                 ' example, fStartHour 170 gives hour 2 and fills columns 3 to 24 of row 8.
                 Do While rsSchedule_Segments.EOF = False
                     iHourOfDay = rsSchedule_Segments.Fields("fStartHour").Value Mod 24
                     iDayOfWeek = (rsSchedule_Segments.Fields("fStartHour").Value - iHourOfDay) / 24 + 1
-                    If (rsSchedule_Segments.Fields("rScheduleState").Value = "2290897FF2B94B8795EB") Then
+                    If (rsSchedule_Segments.Fields("rScheduleState").Value = UNOCC_PK) Then
                         sThisState = BILLABLE_SYMBOL
                     Else
                         sThisState = NON_BILLABLE_SYMBOL
                     End If
 
                     'enter rest of hours the first day
-                    For iHour = iHourOfDay + 1 To 24
+                    For iHour = iHourOfDay + 1 To COL_11PM
                         ScheduleGridCells(iDay, iHour) = sThisState
                     Next
 
@@ -292,12 +292,12 @@ Partial Friend Class Main_Window
             'fill schedule grid
             If bFillGrid Then
                 gridSchedule.Size = New System.Drawing.Size(1120, 190)
-                For iDay = 1 To 8
+                For iDay = MONDAY To HOLIDAY
                     gridSchedule.Row = iDay
                     gridSchedule.Col = 0
                     gridSchedule.Text = DaysOfWeek(iDay)
 
-                    For iHour = 1 To 24
+                    For iHour = COL_12AM To COL_11PM
                         gridSchedule.Col = iHour
                         gridSchedule.Text = ScheduleGridCells(iDay, iHour)
                     Next
@@ -377,7 +377,7 @@ Partial Friend Class Main_Window
     Private Sub cmdSaveScheduleName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSaveScheduleName.Click
         Dim sNewText As String
         Dim rsSchedules As ADODB.Recordset
-        Dim iIndexToSet As Short = -1
+        Dim iIndexToSet As Short = NONE_SELECTED
         Dim iScheduleIndex As Short = 1
         Try
             sNewText = Trim(txtEditScheduleName.Text)
@@ -421,9 +421,7 @@ Partial Friend Class Main_Window
 
     Private Sub cmdFindUser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFindUser.Click
         Dim sPK As String
-        Dim bFound As Boolean
         Dim iRow As Integer
-        Dim iTemp As Integer
 
         Dim iCount As Integer = 1
 
@@ -444,19 +442,16 @@ Partial Friend Class Main_Window
         End If
 
         sPK = RS.Fields("fPK").Value
-        bFound = False
         ' If the first hit's row is above the top row, or more than 10 rows below it, the grid
         ' scrolls to bring that row to the top.
         For iRow = 1 To gridUsers.Rows
             If UserGridPKs(iRow) = sPK Then
                 gridUsers.Row = iRow
-                iTemp = Math.Min(gridUsers.Rows - iRow, 10)
                 If gridUsers.TopRow > iRow Then
                     gridUsers.TopRow = iRow
                 ElseIf gridUsers.TopRow < iRow - 10 Then
                     gridUsers.TopRow = iRow
                 End If
-                bFound = True
             End If
         Next
 

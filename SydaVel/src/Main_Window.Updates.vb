@@ -298,7 +298,7 @@ GetOutTaDodge:
 				' -1 is the VB True value and is what gets written to the bit columns. Keep it -1
 				' rather than 1 so the Not test below and the "<> False" test for the grid both
 				' stay correct.
-				iAdministrator = -1
+				iAdministrator = BOOL_DB_YES
 			End If
 			
 			
@@ -317,7 +317,7 @@ GetOutTaDodge:
 					chkboxAdministrator.Focus()
 					Exit Sub
 				End If
-				iSuperUser = -1
+				iSuperUser = BOOL_DB_YES
 			End If
 			
 			'First Update the user table
@@ -413,7 +413,7 @@ GetOutTaDodge:
 			If isBACnet.Checked Then sOPCTagName = "" : sObjectCode = "" : sAttribute = "" 'a BACnet zone keeps no OPC tag, type or attribute
 			Dim strIPAddress As String = SQL_Encode(txtIPAddress.Text)
 			
-			sQuery = "UPDATE tbl_Zone " & "SET fName = '" & sZoneName & "', " & "fDeviceAddress = '" & sOPCDeviceAddress & "', " & "fInstanceNumber = '" & sZoneInstanceNumber & "', " & "fOPCTagName = '" & sOPCTagName & "', " & "rRate = '" & RateComboPKs(comboRate.SelectedIndex + 1) & "',  " & "fZoneNumber = '" & sZoneNumber & "', " & "fObjectCode = '" & sObjectCode & "', " & "fAttribute = '" & sAttribute & "' , " & "fEtherlink_Address = '" & strIPAddress & "' , " & "fBACnet = '" & If(isBACnet.Checked, -1, 0) & "' , " & "fBACnetDeviceCode = '" & BACDevType.SelectedIndex & "' " & "WHERE fPK = '" & sZonePK & "'"
+			sQuery = "UPDATE tbl_Zone " & "SET fName = '" & sZoneName & "', " & "fDeviceAddress = '" & sOPCDeviceAddress & "', " & "fInstanceNumber = '" & sZoneInstanceNumber & "', " & "fOPCTagName = '" & sOPCTagName & "', " & "rRate = '" & RateComboPKs(comboRate.SelectedIndex + 1) & "',  " & "fZoneNumber = '" & sZoneNumber & "', " & "fObjectCode = '" & sObjectCode & "', " & "fAttribute = '" & sAttribute & "' , " & "fEtherlink_Address = '" & strIPAddress & "' , " & "fBACnet = '" & If(isBACnet.Checked, BOOL_DB_YES, BOOL_DB_NO) & "' , " & "fBACnetDeviceCode = '" & BACDevType.SelectedIndex & "' " & "WHERE fPK = '" & sZonePK & "'"
 			activeConn.Execute(sQuery)
 			'Note that if you change the sort order on GRID zones the UPDATE data will not corrrectly reflect on the grid.  Make sure that sort order hasn't changed.
 			

@@ -493,19 +493,19 @@ Partial Friend Class Main_Window
                 Select Case rsDetails.Fields("fObjectCode").Value
 
                     Case CAL_OBJECT
-                        comboObjectType.SelectedIndex = 0
+                        comboObjectType.SelectedIndex = CAL_INDEX
                         'fill the combobox with the attributes for counters
-                        fillAttributesCombo(CStr(0), rsDetails.Fields("fAttribute").Value)
+                        fillAttributesCombo(CStr(CAL_INDEX), rsDetails.Fields("fAttribute").Value)
 
                     Case TIM_OBJECT
-                        comboObjectType.SelectedIndex = 1
+                        comboObjectType.SelectedIndex = TIM_INDEX
                         'fill the combobox with the attributes for summers
-                        fillAttributesCombo(CStr(1), rsDetails.Fields("fAttribute").Value)
+                        fillAttributesCombo(CStr(TIM_INDEX), rsDetails.Fields("fAttribute").Value)
 
                     Case Else
                         comboObjectType.SelectedIndex = NONE_SELECTED
                         'fill the combobox with the attributes for etherlink devices
-                        fillAttributesCombo(CStr(-1), rsDetails.Fields("fAttribute").Value)
+                        fillAttributesCombo(CStr(NONE_SELECTED), rsDetails.Fields("fAttribute").Value)
 
                 End Select
 
