@@ -378,25 +378,21 @@ Partial Friend Class Main_Window
     Public Function getDay(ByVal iHour As Integer) As Integer
         'this returns a day index 1-8 for the hour of the week
 
-        Dim iHour2 As Integer
-
-        iHour2 = iHour
-
         ' Each 24-hour band is one day: 0-23 gives 1, 50 gives 3, 144-167 gives 7. Every hour from
         ' 168 up gives 8, and negatives give 1.
-        If iHour2 >= 168 Then
+        If iHour >= HOURS_PER_WEEK Then
             Return 8
-        ElseIf iHour2 >= 144 Then
+        ElseIf iHour >= 144 Then
             Return 7
-        ElseIf iHour2 >= 120 Then
+        ElseIf iHour >= 120 Then
             Return 6
-        ElseIf iHour2 >= 96 Then
+        ElseIf iHour >= 96 Then
             Return 5
-        ElseIf iHour2 >= 72 Then
+        ElseIf iHour >= 72 Then
             Return 4
-        ElseIf iHour2 >= 48 Then
+        ElseIf iHour >= 48 Then
             Return 3
-        ElseIf iHour2 >= 24 Then
+        ElseIf iHour >= 24 Then
             Return 2
         Else
             Return 1
@@ -475,7 +471,6 @@ Partial Friend Class Main_Window
         Dim sQuery As String
         Dim rsData As ADODB.Recordset
         Dim sLastTenantPK As String
-        Dim nAge, nYear As Short
         Dim file As System.IO.StreamWriter
 
         Try
@@ -490,9 +485,6 @@ Partial Friend Class Main_Window
             "ORDER BY tbl_Tenant.fName, tbl_User.fLastName"
 
             rsData = activeConn.Execute(sQuery)
-            nAge = 1
-            nYear = 1
-
             Dim sUserZones As String
             Dim sUserPhone As String
             ' The file name is relative, so the file lands in the current working directory, and a
@@ -524,7 +516,6 @@ Partial Friend Class Main_Window
                     file.WriteLine(rsData.Fields("fLastName").Value & ", " & rsData.Fields("fFirstName").Value & ", ********, " & sUserZones & ", " & sUserPhone)
 
                     rsData.MoveNext()
-                    nAge += 1
                 Loop Until rsData.EOF
 
             Else
@@ -570,7 +561,7 @@ Partial Friend Class Main_Window
         Dim iRow As Integer = gridRates.Row
         Dim bResponse As MsgBoxResult
 
-        bResponse = MsgBox("This will delete the rate named " & gridRates.TextMatrix(gridRates.Row, esColumnHeader.eshRateName) & ".  Proceed with deletion?", MsgBoxStyle.YesNo)
+        bResponse = MsgBox("This will delete the rate named " & gridRates.TextMatrix(gridRates.Row, RateGridColumns.RateNameColumn) & ".  Proceed with deletion?", MsgBoxStyle.YesNo)
         If (bResponse = MsgBoxResult.No) Then Return
 
         sQuery = "DELETE FROM tbl_BillingRate WHERE fPK = ?"

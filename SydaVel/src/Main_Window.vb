@@ -248,8 +248,8 @@ Partial Friend Class Main_Window
 	Private Const RATES_RATE_COL As Short = 1
 	Private Const RATES_UNITS_COL As Short = 2
 	Private Const RATES_TYPE_COL As Short = 3
-	Private Enum esColumnHeader
-		eshRateName = RATES_NAME_COL
+	Private Enum RateGridColumns
+		RateNameColumn = RATES_NAME_COL
 	End Enum
 	Private Enum ZoneGridColumns
 		ZoneColumn = ZONES_NUMBER_COL

@@ -68,7 +68,7 @@ Public Class OPC
                 ItemIDs(1) = OPCDevice & ".@" _
                              & CStr(OPCAddress) & "." & ObjectType & "." & ObjectAttribute & "#" & CStr(InstanceNum)
                 Int32Values(1) = RequestedTime
-                Values(1) = CInt(Int32Values(1))      'write an Int
+                Values(1) = Int32Values(1)      'write an Int
                 DataTypes(1) = CShort(vbInteger)
                 ClientHandles(1) = 1
                 accessPaths(1) = ""    'blank to appease VB .NET 2003
@@ -293,7 +293,6 @@ Public Class OPC
                 DataTypes(1) = CShort(vbInteger)
                 ClientHandles(1) = 1            'make the client handle unique for every item in group
                 accessPaths(1) = ""             'to appease VB .NET 2003 bug.
-                Dim checkItem As Boolean = True
                 thisItems.AddItems(1, ItemIDs, ClientHandles, itemServerHandles, Errors, DataTypes, accessPaths)
 
                 If Errors(1) = 0 Then

@@ -99,7 +99,7 @@ Public Module Utility
         iRnd = (65535 - 1) * Rnd() + 0.123456789
 
         ' Get time (in milliseconds) since 1/1/1970.
-        dNow = (Now().ToOADate - New Date(CInt("1970"), CInt("1"), CInt("1")).ToOADate) * 24 * 60 * 60 * 1000
+        dNow = (Now().ToOADate - New Date(1970, 1, 1).ToOADate) * 24 * 60 * 60 * 1000
 
         ' Multiply the "now" by a random number
         dNow = dNow * iRnd
@@ -110,10 +110,10 @@ Public Module Utility
         cPadding = Convert.ToChar("A")
         ' Every key leaves here exactly 20 characters. Short ones are padded with A, and long ones
         ' lose their trailing time digits.
-        If Len(sPK) < 20 Then
-            sPK = sPK.PadRight(20, cPadding)
-        ElseIf Len(sPK) > 20 Then
-            sPK = sPK.Substring(0, 20)
+        If Len(sPK) < PRIMARY_KEY_LENGTH Then
+            sPK = sPK.PadRight(PRIMARY_KEY_LENGTH, cPadding)
+        ElseIf Len(sPK) > PRIMARY_KEY_LENGTH Then
+            sPK = sPK.Substring(0, PRIMARY_KEY_LENGTH)
         End If
 
         Return sPK
@@ -136,8 +136,8 @@ Public Module Utility
         intHour = iTime - 1
 
         ' Columns 1 to 12 cover midnight through 11am.
-        If iTime < 13 Then
-            If iTime = 1 Then
+        If iTime < COL_12_NOON Then
+            If iTime = COL_12AM Then
                 Return "12 Mdnt"
             Else
                 If iTime < 11 Then
@@ -147,7 +147,7 @@ Public Module Utility
                 End If
             End If
         Else
-            If iTime = 13 Then
+            If iTime = COL_12_NOON Then
                 Return "12 Noon"
             Else
                 If iTime < 23 Then
@@ -207,9 +207,7 @@ Public Module Utility
         Dim intKb As Integer = CInt(fi.Length \ 1024)
         Dim intMb As Integer = CInt(Fix(intKb / 1024))
         Dim Leng As Integer = intMb.ToString.Length
-        Dim stremainder As Double = Math.Round(intKb / 1024, Leng)
-
-        Return stremainder
+        Return Math.Round(intKb / 1024, Leng)
 
     End Function
 
@@ -237,10 +235,10 @@ Public Module Utility
         Dim strPhone As String = ""
         Dim i As Integer = 0
         Dim loc As Integer = 13
-        Const Char_Start As String = "("
-        Const Char_m2 As String = ")"
-        Const Char_p As String = "-"
-        Const Char_End As String = " "
+        Const Char_OpenParen As String = "("
+        Const Char_CloseParen As String = ")"
+        Const Char_Dash As String = "-"
+        Const Char_Space As String = " "
 
         If inputString IsNot Nothing Then strPhone = inputString
 
@@ -254,30 +252,30 @@ Public Module Utility
                         cleanString = strPhone(i) & cleanString
                         i -= 1
                     Else
-                        cleanString = Char_End & cleanString
+                        cleanString = Char_Space & cleanString
                     End If
                 Case 9
-                    cleanString = Char_p & cleanString
+                    cleanString = Char_Dash & cleanString
                 Case Is > 5 ' "999"
                     If i >= 0 Then
                         cleanString = strPhone(i) & cleanString
                         i -= 1
                     Else
-                        cleanString = Char_End & cleanString
+                        cleanString = Char_Space & cleanString
                     End If
                 Case 5
-                    cleanString = Char_End & cleanString
+                    cleanString = Char_Space & cleanString
                 Case 4
-                    cleanString = Char_m2 & cleanString
+                    cleanString = Char_CloseParen & cleanString
                 Case Is > 0 ' "999"
                     If i >= 0 Then
                         cleanString = strPhone(i) & cleanString
                         i -= 1
                     Else
-                        cleanString = Char_End & cleanString
+                        cleanString = Char_Space & cleanString
                     End If
                 Case 0
-                    cleanString = Char_Start & cleanString
+                    cleanString = Char_OpenParen & cleanString
                     Exit Do
                 Case Else
             End Select
