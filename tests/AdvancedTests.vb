@@ -3,7 +3,7 @@ Imports SydaVel
 
 Public Class AdvancedTests
     ''' <summary>
-    ''' C1, C2: the Advanced tab shows the configuration; saving needs a state, writes it with the
+    ''' The Advanced tab shows the configuration; saving needs a state, writes it with the
     ''' intro letter, and empties an install folder that doesn't exist.
     ''' </summary>
     <Fact>
@@ -37,7 +37,7 @@ Public Class AdvancedTests
     End Sub
 
     ''' <summary>
-    ''' C1, C2: a configuration with no management address still shows; saving twice keeps one
+    ''' A configuration with no management address still shows; saving twice keeps one
     ''' management address and the phone settings that have no box on the tab.
     ''' </summary>
     <Fact>
@@ -57,7 +57,7 @@ Public Class AdvancedTests
     End Sub
 
     ''' <summary>
-    ''' C3: the folder picked in the folder dialog fills the install folder box.
+    ''' The folder picked in the folder dialog fills the install folder box.
     ''' </summary>
     <Fact>
     Public Sub PickInstallFolder()
@@ -78,7 +78,7 @@ Public Class AdvancedTests
     End Sub
 
     ''' <summary>
-    ''' C4: the tenant/user data file lists each tenant in capitals with its users, passwords hidden.
+    ''' The tenant/user data file lists each tenant in capitals with its users, passwords hidden.
     ''' </summary>
     <Fact>
     Public Sub WriteTenantUserData()
@@ -93,7 +93,7 @@ Public Class AdvancedTests
     End Sub
 
     ''' <summary>
-    ''' C5: a tab click checks the licence's evaluation date; one not yet reached lets the tab load.
+    ''' A tab click checks the licence's evaluation date; one not yet reached lets the tab load.
     ''' </summary>
     <Fact>
     Public Sub TabClickChecksEvaluationAndLoads()
@@ -106,7 +106,7 @@ Public Class AdvancedTests
     End Sub
 
     ''' <summary>
-    ''' U8: the selected user's card, with the tenant and its weekly schedule (a block that runs
+    ''' The selected user's card, with the tenant and its weekly schedule (a block that runs
     ''' past midnight ends at midnight and goes on the next day), is written (the print that follows
     ''' fails without a printer); with no user selected, the prompt.
     ''' </summary>
@@ -130,7 +130,7 @@ Public Class AdvancedTests
     End Sub
 
     ''' <summary>
-    ''' U9: a card for each user with zones, in the UserCards folder.
+    ''' A card for each user with zones, in the UserCards folder.
     ''' </summary>
     <Fact>
     Public Sub WriteAllUserCards()

@@ -2,7 +2,7 @@ Imports GetLicenseKey
 
 Public Class LicensingTests
     ''' <summary>
-    ''' S1, L1: Main_Window_Load's check refuses on a machine without License.dat.
+    ''' Main_Window_Load's check refuses on a machine without License.dat.
     ''' </summary>
     <Fact>
     Public Sub StartRefusesWithoutLicence()
@@ -15,7 +15,7 @@ Public Class LicensingTests
     End Sub
 
     ''' <summary>
-    ''' L2: a past date has expired; a future one and an empty one (a full licence) pass.
+    ''' A past date has expired; a future one and an empty one (a full licence) pass.
     ''' </summary>
     <Fact>
     Public Sub EvaluationPeriod()
@@ -30,7 +30,7 @@ Public Class LicensingTests
     End Sub
 
     ''' <summary>
-    ''' L3: a password survives the round trip; text that was never encrypted decrypts as "Invalid".
+    ''' A password survives the round trip; text that was never encrypted decrypts as "Invalid".
     ''' </summary>
     <Fact>
     Public Sub PasswordRoundTrip()

@@ -2,7 +2,7 @@ Imports SydaVel
 
 Public Class OPCTests
     ''' <summary>
-    ''' Z7: Verify on the Zones tab gives the well-formed item ID as valid, twice in a run; an empty
+    ''' Verify on the Zones tab gives the well-formed item ID as valid, twice in a run; an empty
     ''' field gives its own prompt.
     ''' </summary>
     <Fact>
@@ -27,7 +27,7 @@ Public Class OPCTests
     End Sub
 
     ''' <summary>
-    ''' Z8: a lower point is written and read back; a point at or above the request is left as it is,
+    ''' A lower point is written and read back; a point at or above the request is left as it is,
     ''' and the next request on the same connection still goes through; a malformed item ID fails.
     ''' </summary>
     <Fact>

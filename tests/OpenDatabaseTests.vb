@@ -2,7 +2,7 @@ Imports System.IO
 
 Public Class OpenDatabaseTests
     ''' <summary>
-    ''' S2: the seed database opens on the default path and its tenant is listed.
+    ''' The seed database opens on the default path and its tenant is listed.
     ''' </summary>
     <Fact>
     Public Sub OpensSeedDatabase()
@@ -13,7 +13,7 @@ Public Class OpenDatabaseTests
     End Sub
 
     ''' <summary>
-    ''' S3: a database older than 2.8f asks to upgrade; No loads nothing and answers "Prelim". A newer
+    ''' A database older than 2.8f asks to upgrade; No loads nothing and answers "Prelim". A newer
     ''' one (2.10a) is not upgraded: the program says which version it found.
     ''' </summary>
     <Fact>
@@ -35,7 +35,7 @@ Public Class OpenDatabaseTests
     End Sub
 
     ''' <summary>
-    ''' S3: when a step fails (here 2.5i, whose report table is already in the database), the
+    ''' When a step fails (here 2.5i, whose report table is already in the database), the
     ''' version of the last finished step is kept, the user is told, and the data still loads.
     ''' </summary>
     <Fact>
@@ -50,7 +50,7 @@ Public Class OpenDatabaseTests
     End Sub
 
     ''' <summary>
-    ''' S3: a 2.7k database, upgraded on Yes, reaches 2.8f with the columns and tables the steps add,
+    ''' A 2.7k database, upgraded on Yes, reaches 2.8f with the columns and tables the steps add,
     ''' and the overrides since 2016 are copied with their start, end and zone name; it then loads.
     ''' </summary>
     <Fact>
@@ -78,7 +78,7 @@ INSERT INTO tbl_Executed_Overrides_OLD (fPK, rZone, fStartDate, fStartTime, fEnd
     End Sub
 
     ''' <summary>
-    ''' S3: a database from before the version stamp (1.0.5), picked outside the default folder and
+    ''' A database from before the version stamp (1.0.5), picked outside the default folder and
     ''' upgraded on Yes, goes through every step to 2.8f with no message after the question, the
     ''' report tables coming from Reports_Data.mdb into that file; a confirmation without a date and
     ''' a user without a password stay Null.

@@ -13,7 +13,7 @@ Public Class ScheduleHolidayTests
     End Function
 
     ''' <summary>
-    ''' H1, H2, H3: the default schedule's week, a dragged block made non-billable and billable
+    ''' The default schedule's week, a dragged block made non-billable and billable
     ''' again in part, saved, and read back the same.
     ''' </summary>
     <Fact>
@@ -42,7 +42,7 @@ Public Class ScheduleHolidayTests
     End Sub
 
     ''' <summary>
-    ''' H4, H5: a new schedule is added with one billable segment and shown; renaming refuses a blank
+    ''' A new schedule is added with one billable segment and shown; renaming refuses a blank
     ''' name, writes a new one and keeps the renamed schedule chosen; a tenant's schedule names
     ''' follow the rename of theirs alone.
     ''' </summary>
@@ -73,7 +73,7 @@ Public Class ScheduleHolidayTests
     End Sub
 
     ''' <summary>
-    ''' D1, D2, D3: holidays in date order across years; a calendar click and a name add one in its
+    ''' Holidays in date order across years; a calendar click and a name add one in its
     ''' place; delete takes the selected one out.
     ''' </summary>
     <Fact>

@@ -2,7 +2,7 @@ Imports SydaVel
 
 Public Class TenantUserTests
     ''' <summary>
-    ''' T1, T2: the tenant list, and a click on a tenant showing it.
+    ''' The tenant list, and a click on a tenant showing it.
     ''' </summary>
     <Fact>
     Public Sub ListAndShowTenant()
@@ -23,7 +23,7 @@ Public Class TenantUserTests
     End Sub
 
     ''' <summary>
-    ''' T3: a tenant needs a state and a schedule; with both it is added with its zones and listed.
+    ''' A tenant needs a state and a schedule; with both it is added with its zones and listed.
     ''' </summary>
     <Fact>
     Public Sub CreateTenant()
@@ -53,7 +53,7 @@ Public Class TenantUserTests
     End Sub
 
     ''' <summary>
-    ''' T4, T5: update writes the shown fields and zones; delete flags the tenant and drops its row.
+    ''' Update writes the shown fields and zones; delete flags the tenant and drops its row.
     ''' </summary>
     <Fact>
     Public Sub UpdateAndDeleteTenant()
@@ -76,7 +76,7 @@ Public Class TenantUserTests
     End Sub
 
     ''' <summary>
-    ''' T6: the dash and ampersand stay; a character a file name can't hold is taken out, with a message.
+    ''' The dash and ampersand stay; a character a file name can't hold is taken out, with a message.
     ''' </summary>
     <Fact>
     Public Sub TenantNameCharacters()
@@ -91,7 +91,7 @@ Public Class TenantUserTests
     End Sub
 
     ''' <summary>
-    ''' U1, U2: the user list leaves out the fixed users; a click shows the user.
+    ''' The user list leaves out the fixed users; a click shows the user.
     ''' </summary>
     <Fact>
     Public Sub ListAndShowUser()
@@ -112,7 +112,7 @@ Public Class TenantUserTests
     End Sub
 
     ''' <summary>
-    ''' U3: password length, tenant and super-user rules, unique login where the web interface is
+    ''' Password length, tenant and super-user rules, unique login where the web interface is
     ''' licensed; then the user is added with its zones.
     ''' </summary>
     <Fact>
@@ -153,7 +153,7 @@ Public Class TenantUserTests
     End Sub
 
     ''' <summary>
-    ''' U4: update writes the names, the login, the encrypted password without its outer spaces and
+    ''' Update writes the names, the login, the encrypted password without its outer spaces and
     ''' the flags; another tenant is refused. With the phone interface the password can't change,
     ''' while the rest can, again and again.
     ''' </summary>
@@ -193,7 +193,7 @@ Public Class TenantUserTests
     End Sub
 
     ''' <summary>
-    ''' U5: delete flags the user, drops its zones and its billing contact role, and its row.
+    ''' Delete flags the user, drops its zones and its billing contact role, and its row.
     ''' </summary>
     <Fact>
     Public Sub DeleteUser()
@@ -209,7 +209,7 @@ Public Class TenantUserTests
     End Sub
 
     ''' <summary>
-    ''' U6, U7: find by name or login and by zone, with Next, and their messages.
+    ''' Find by name or login and by zone, with Next, and their messages.
     ''' </summary>
     <Fact>
     Public Sub FindUsers()

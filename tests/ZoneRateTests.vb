@@ -11,7 +11,7 @@ Public Class ZoneRateTests
     End Sub
 
     ''' <summary>
-    ''' Z1, Z2: the zone list with its BACnet row tinted and no device type chosen, and a click
+    ''' The zone list with its BACnet row tinted and no device type chosen, and a click
     ''' showing a zone.
     ''' </summary>
     <Fact>
@@ -38,7 +38,7 @@ Public Class ZoneRateTests
     End Sub
 
     ''' <summary>
-    ''' Z3: the checks in the code's order, then the zone is added and listed.
+    ''' The checks in the code's order, then the zone is added and listed.
     ''' </summary>
     <Fact>
     Public Sub CreateZone()
@@ -76,7 +76,7 @@ Public Class ZoneRateTests
     End Sub
 
     ''' <summary>
-    ''' Z4: update writes the fields; a BACnet zone takes larger device addresses than an ASI one;
+    ''' Update writes the fields; a BACnet zone takes larger device addresses than an ASI one;
     ''' an empty device address is asked for.
     ''' </summary>
     <Fact>
@@ -105,7 +105,7 @@ Public Class ZoneRateTests
     End Sub
 
     ''' <summary>
-    ''' Z5: delete takes the zone and its links out.
+    ''' Delete takes the zone and its links out.
     ''' </summary>
     <Fact>
     Public Sub DeleteZone()
@@ -120,7 +120,7 @@ Public Class ZoneRateTests
     End Sub
 
     ''' <summary>
-    ''' Z6: object types give their attributes; the BACnet box and device type clear and set each other.
+    ''' Object types give their attributes; the BACnet box and device type clear and set each other.
     ''' </summary>
     <Fact>
     Public Sub ObjectTypeAndBACnet()
@@ -145,7 +145,7 @@ Public Class ZoneRateTests
     End Sub
 
     ''' <summary>
-    ''' R1, R2: the rate list, and a click showing a rate in dollars and cents.
+    ''' The rate list, and a click showing a rate in dollars and cents.
     ''' </summary>
     <Fact>
     Public Sub ListAndShowRate()
@@ -165,7 +165,7 @@ Public Class ZoneRateTests
     End Sub
 
     ''' <summary>
-    ''' R3, R4, R5: add (units, type and a name new in any case required), update, and delete clearing
+    ''' Add (units, type and a name new in any case required), update, and delete clearing
     ''' the zones' rate.
     ''' </summary>
     <Fact>
