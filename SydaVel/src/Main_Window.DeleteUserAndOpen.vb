@@ -21,7 +21,7 @@ Partial Friend Class Main_Window
 		selGridRow = gridUsers.Row
 		' Rows below FixedRows are headers and hold no user, so they lead to the selection prompt.
 		If gridUsers.Row >= gridUsers.FixedRows Then
-			response = MsgBox("Delete user """ & gridUsers.get_TextMatrix(CInt(selGridRow), USERS_NAME_COL) & """ from Tenant """ & gridUsers.get_TextMatrix(CInt(selGridRow), USERS_TENANT_COL) & """?", MsgBoxStyle.YesNo, "Delete user")
+			response = MsgBox("Delete user """ & gridUsers.get_TextMatrix(selGridRow, USERS_NAME_COL) & """ from Tenant """ & gridUsers.get_TextMatrix(selGridRow, USERS_TENANT_COL) & """?", MsgBoxStyle.YesNo, "Delete user")
 			If response = MsgBoxResult.Yes Then
 				UserPK = UserGridPKs(selGridRow)
 				
@@ -33,7 +33,7 @@ Partial Friend Class Main_Window
 				strSQL = "DELETE FROM rel_Users_to_Zones WHERE rUser = '" & Replace(UserPK, "'", "''") & "'"
 				activeConn.Execute(strSQL)
 				
-				gridUsers.RemoveItem(CInt(selGridRow))
+				gridUsers.RemoveItem(selGridRow)
 				' RemoveItem has already dropped Rows by one, so each key shifts up a slot to stay
 				' aligned with its grid row. With 5 rows and row 2 deleted, keys 3 and 4 move to 2
 				' and 3.

@@ -15,7 +15,7 @@ Partial Friend Class Main_Window
 		
 		
 		Dim fName As String = "C:\IxvoLor\UserCards"
-		Dim sExcelFilename As String = fName & "\UserCard.txt"
+		Dim sCardFilename As String = fName & "\UserCard.txt"
 		Dim sSQL As String = ""
 		Dim PrintX As StreamWriter
 		Dim sUserPK As String
@@ -45,9 +45,9 @@ Partial Friend Class Main_Window
 			
 			' The file name comes from first name plus last name. Users with the same name write
 			' to the same file, and the later one overwrites the earlier.
-			sExcelFilename = CStr(rs.Fields("fFirstName").Value & rs.Fields("fLastName").Value & "_HowTo.txt")
+			sCardFilename = rs.Fields("fFirstName").Value & rs.Fields("fLastName").Value & "_HowTo.txt"
 			
-			PrintX = New StreamWriter("C:\IxvoLor\UserCards\" & sExcelFilename)
+			PrintX = New StreamWriter("C:\IxvoLor\UserCards\" & sCardFilename)
 			Print_User_Card(PrintX, rs, sUserPK, "", False)
 			' The writer is closed before the same file is opened for reading, so everything
 			' written is on disk.
@@ -56,7 +56,7 @@ Partial Friend Class Main_Window
 			
 			' fileToPrint and printFont are form fields. They are set before Print so they hold
 			' the file and font while the document prints.
-			fileToPrint = New System.IO.StreamReader(fName & "\" & sExcelFilename)
+			fileToPrint = New System.IO.StreamReader(fName & "\" & sCardFilename)
 			printFont = New Font("Arial", 14)
 			PrintDocument1.Print()
 			

@@ -122,8 +122,8 @@ Partial Friend Class Main_Window
 					txtPhoneNumber.Text = PadLeft(CStr(rUsers.Fields("fPhoneNumber").Value).Replace("-", "").Replace(" ", "").Replace("(", "").Replace(")", ""), 10)
 				End If
 				txtLogin.Text = rUsers.Fields("fLogin").Value
-				chkboxAdministrator.Checked = (rUsers.Fields("fAccountAdministrator").Value = CShort(True))
-				chkSuperUser.Checked = (rUsers.Fields("fSuperUser").Value = CShort(True))
+				chkboxAdministrator.Checked = (rUsers.Fields("fAccountAdministrator").Value = BOOL_DB_YES)
+				chkSuperUser.Checked = (rUsers.Fields("fSuperUser").Value = BOOL_DB_YES)
 				cmdUpdateUser.Enabled = True
 				gbShowingExistingUser = True
 			End If
