@@ -374,7 +374,6 @@ Partial Friend Class Main_Window
         Dim IsAdmin As String
         Dim PhoneNumber As String
         Dim ParsedPhoneNumber As String
-        Dim BookEndSQL As String
         Dim exp As Exception
 
         IsAdmin = "No"
@@ -403,7 +402,6 @@ Partial Friend Class Main_Window
                 ' ok, for each hit in user database, I have to query the Users_to_Zones
                 ' database and query all zones (if any) and place them in the grid along
                 ' with the users... Let's get busy
-                BookEndSQL = ""
                 Do While Not rs1.EOF
 
                     UserZones = getUserZones(CType(rs1.Fields("UserPK").Value, String), CType(rs1.Fields("TenantPK").Value, String))

@@ -34,10 +34,8 @@ Partial Friend Class Main_Window
         Dim msgResult As MsgBoxResult = MsgBoxResult.Ignore
 
         Dim dbStructureOK As Boolean = True
-        Dim reportDBOK As Boolean = False
         Dim invalidDB As Boolean = False
         Dim DBversionNumber As String = ""
-        Dim upgradeStarted As Boolean = False
         Dim upgradeComplete As Boolean = False
         Try
             recs = activeConn.Execute("SELECT fDatabaseVersion FROM tbl_Configuration")
@@ -192,12 +190,10 @@ Partial Friend Class Main_Window
                     DBversionNumber = "1.5"
                 End If
                 If DBversionNumber = "1.5" Then
-                    upgradeStarted = True
                     activeConn.Execute("ALTER TABLE tbl_Activity_Audit ADD fCallingNumber varchar(40)")
                     DBversionNumber = "1.5a"
                 End If
                 If DBversionNumber = "1.5a" Then
-                    upgradeStarted = True
                     activeConn.Execute("ALTER TABLE tbl_User ADD fLogin varchar(40)")
                     ' The login is the first initial plus the last name, e.g. "Ann" and "Lee" give
                     ' "ALee". In Jet SQL, + returns Null if either part is Null, so users missing
@@ -206,57 +202,47 @@ Partial Friend Class Main_Window
                     DBversionNumber = "1.5b"
                 End If
                 If DBversionNumber = "1.5b" Then
-                    upgradeStarted = True
                     activeConn.Execute("CREATE TABLE tbl_WebSessions (fPK varchar(20), rUser varchar(20), fCreatedDate DateTime, fCreatedTime DateTime, fLastActiveTime DateTime, fLastActiveDate DateTime)")
                     DBversionNumber = "1.5c"
                 End If
                 If DBversionNumber = "1.5c" Then
-                    upgradeStarted = True
                     activeConn.Execute("ALTER TABLE tbl_Activity_Audit ADD rSession varchar(20) ")
                     DBversionNumber = "1.5d"
                 End If
                 If DBversionNumber = "1.5d" Then
-                    upgradeStarted = True
                     activeConn.Execute("ALTER TABLE tbl_Configuration ADD fWebURL varchar(255) DEFAULT 'http://'")
                     DBversionNumber = "1.5e"
                 End If
                 If DBversionNumber = "1.5e" Then
-                    upgradeStarted = True
                     activeConn.Execute("ALTER TABLE tbl_Executed_Overrides ADD fCurtailed INTEGER, fCurtailedDate DateTime, fCurtailedTime DateTime")
                     activeConn.Execute("UPDATE tbl_Executed_Overrides SET fCurtailed = 0")
                     DBversionNumber = "1.5f"
                 End If
                 If DBversionNumber = "1.5f" Then
-                    upgradeStarted = True
                     activeConn.Execute("ALTER TABLE tbl_Executed_Overrides ADD rCurtailedRequest varchar(20) DEFAULT ''")
                     DBversionNumber = "1.5g"
                 End If
                 If DBversionNumber = "1.5g" Then
-                    upgradeStarted = True
                     activeConn.Execute("ALTER TABLE tbl_Configuration ADD rMasterTenant varchar(20) DEFAULT '' ")
                     activeConn.Execute("ALTER TABLE tbl_Tenant ADD fLogoFile varchar(255) DEFAULT ''")
                     DBversionNumber = "1.5h"
                 End If
                 If DBversionNumber = "1.5h" Then
-                    upgradeStarted = True
                     activeConn.Execute("ALTER TABLE tbl_User ADD fEmail varchar(255), fNotifyMyZone BIT , fNotifyAnyZone BIT , fNotifyExpiring BIT")
                     DBversionNumber = "1.5i"
                 End If
                 If DBversionNumber = "1.5i" Then
-                    upgradeStarted = True
                     activeConn.Execute("ALTER TABLE tbl_User ADD fAccountAdministrator BIT ")
                     ' The update makes no existing user an account administrator.
                     activeConn.Execute("UPDATE tbl_User SET fAccountAdministrator = 0")
                     DBversionNumber = "2.1a"
                 End If
                 If DBversionNumber = "2.1a" Then
-                    upgradeStarted = True
                     activeConn.Execute("ALTER TABLE tbl_Configuration ADD fSessionTimeout INTEGER DEFAULT 5, " _
                                         & " fInstallFolder varchar(255) DEFAULT 'c:\IxvoLor\webServer\IxvoLor\' ")
                     DBversionNumber = "2.1b"
                 End If
                 If DBversionNumber = "2.1b" Then
-                    upgradeStarted = True
                     activeConn.Execute("ALTER TABLE tbl_Configuration ADD " _
                                        & " fMAXRequestHours INTEGER DEFAULT 10, " _
                                        & " fMAXRequestMinutes INTEGER DEFAULT 0, " _
@@ -265,14 +251,12 @@ Partial Friend Class Main_Window
                     DBversionNumber = "2.1c"
                 End If
                 If DBversionNumber = "2.1c" Then
-                    upgradeStarted = True
                     activeConn.Execute("ALTER TABLE tbl_Configuration ADD " _
                                        & " fProcessUsername varchar(50), fProcessUserPassword varchar(50), " _
                                        & " fProcessUserDomain varchar(50)")
                     DBversionNumber = "2.3a"
                 End If
                 If DBversionNumber = "2.3a" Then
-                    upgradeStarted = True
                     activeConn.Execute("CREATE TABLE tbl_Status " _
                                        & " (fPK varchar(20), " _
                                        & " fSchedulerLastTime DateTime, fSchedulerLastDate DateTime, " _
@@ -283,13 +267,11 @@ Partial Friend Class Main_Window
                     DBversionNumber = "2.4a"
                 End If
                 If DBversionNumber = "2.4a" Then
-                    upgradeStarted = True
                     activeConn.Execute("ALTER TABLE tbl_Configuration ADD " _
                                        & " fManagementPhone varchar(20), fManagementEmail varchar(70) ")
                     DBversionNumber = "2.5a"
                 End If
                 If DBversionNumber = "2.5a" Then
-                    upgradeStarted = True
                     activeConn.Execute("CREATE TABLE tbl_DB_Maintenance(fEnabled BIT, " _
                                        & " fScheduleDOW varchar(15), fLastCompactDate DateTime, fLastCompactTime DateTime, " _
                                        & " fScheduleTOD DateTime)")
@@ -304,14 +286,12 @@ Partial Friend Class Main_Window
                     DBversionNumber = "2.5b"
                 End If
                 If DBversionNumber = "2.5b" Then
-                    upgradeStarted = True
                     activeConn.Execute("CREATE TABLE tbl_Etherlink_Events(fPK varchar(20), " _
                                        & " fIP_Address varchar(20), fCreated DateTime, fResetTimestamp DateTime)")
                     activeConn.Execute("ALTER TABLE tbl_Zone ADD fEtherlink_Address varchar(20)")
                     DBversionNumber = "2.5c"
                 End If
                 If DBversionNumber = "2.5c" Then
-                    upgradeStarted = True
                     activeConn.Execute("ALTER TABLE tbl_Etherlink_Events ADD rOverride varchar(20) ")
                     DBversionNumber = "2.5d"
                 End If
@@ -788,7 +768,6 @@ Partial Friend Class Main_Window
         tabsMain.Visible = True
         Dim screenWidth As Integer = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Size.Width
         Dim screenHeight As Integer = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Size.Height
-        Dim formWidth As Integer = Me.Width
         Me.Top = 20
         Me.Left = 10
 

@@ -146,7 +146,7 @@ Partial Friend Class Main_Window
 		
 		Dim dlgResult As MsgBoxResult
 		Dim sQuery, sTenantPK, sTenantContactPK, sSelectedStatePK, strTenantScheduleAsPick, sTenantSchedulePK As String
-		Dim ss As Tenant_Address
+		Dim tenantAddress As Tenant_Address
 		Dim iRow As Short
 		Dim rs As Recordset
 		Dim sStreetAddressPK As String
@@ -200,14 +200,14 @@ Partial Friend Class Main_Window
 					sQuery = "UPDATE tbl_Address " & "SET fStreet = '" & SQL_Encode(Trim(txtStreet1.Text)) & "', " & "fStreet2 = '" & SQL_Encode(Trim(txtStreet2.Text)) & "', " & "fStreet3 = '" & SQL_Encode(Trim(txtStreet3.Text)) & "', " & "fCity = '" & SQL_Encode(Trim(txtCity.Text)) & "', " & "rState_Province = '" & sSelectedStatePK & "', " & "fZip_PostalCode = '" & SQL_Encode(Trim(txtZipCode.Text)) & "', " & "fDeleted = " & 0 & " " & "WHERE fPK = '" & sStreetAddressPK & "'"
 					activeConn.Execute(sQuery)
 					
-					'Update the concatenated mailing addrees for the grid ss.CityStateZip
-					getConcatenatedAddress(sStreetAddressPK, ss)
+					'Update the concatenated mailing addrees for the grid tenantAddress.CityStateZip
+					getConcatenatedAddress(sStreetAddressPK, tenantAddress)
 				Else
 					' A tenant row with no result here shows "Unknown" in the address columns
 					' instead of failing.
-					ss.Street = "Unknown"
-					ss.CityStateZip = "Unknown"
-					ss.Country = "Unknown"
+					tenantAddress.Street = "Unknown"
+					tenantAddress.CityStateZip = "Unknown"
+					tenantAddress.Country = "Unknown"
 				End If
 				rs.Close()
 				
@@ -217,9 +217,9 @@ Partial Friend Class Main_Window
 				gridTenants.TextMatrix(iRow, TENANTS_SCHEDULE_COL) = TenantScheduleNames(strTenantScheduleAsPick)
 				' Read back after SaveTenantZoneData so the grid shows the zones just saved.
 				gridTenants.TextMatrix(iRow, TENANTS_ZONES_COL) = getTenantZones(sTenantPK, cTenantZones, True)
-				gridTenants.TextMatrix(iRow, TENANTS_ADDRESSLINE1_COL) = ss.Street
-				gridTenants.TextMatrix(iRow, TENANTS_ADDRESSLINE2_COL) = ss.CityStateZip
-				gridTenants.TextMatrix(iRow, TENANTS_ADDRESSLINE3_COL) = ss.Country
+				gridTenants.TextMatrix(iRow, TENANTS_ADDRESSLINE1_COL) = tenantAddress.Street
+				gridTenants.TextMatrix(iRow, TENANTS_ADDRESSLINE2_COL) = tenantAddress.CityStateZip
+				gridTenants.TextMatrix(iRow, TENANTS_ADDRESSLINE3_COL) = tenantAddress.Country
 				If sTenantContactPK = "" Then
 					gridTenants.TextMatrix(iRow, TENANTS_CONTACT_COL) = ""
 				Else

@@ -74,10 +74,6 @@ Partial Friend Class Main_Window
 
         Dim rs2 As ADODB.Recordset
         Dim sQuery As String
-        Dim bInverse As Boolean = False
-        Dim bIsDifferent As Boolean = True
-        Dim bIsAnAfterHoursSchedule As Boolean = True
-        Dim sValuesOutside As String = ""
         Dim uInfo As UserCard_Info
 
         Try

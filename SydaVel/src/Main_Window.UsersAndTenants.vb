@@ -137,18 +137,18 @@ Partial Friend Class Main_Window
     End Sub
 	
 	Public Sub ShowSelectedTenant_byPK(ByVal thisTenantPK As Object, ByRef thisComboBox As ComboBox)
-		Dim beenThere As Integer
+		Dim tenantIndex As Integer
 		
 		'UPGRADE_WARNING: Use of Null/IsNull() detected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="2EED02CB-5C0E-4DC1-AE94-4FAA3A30F51A"'
 		If IsDBNull(thisTenantPK) Then
 			thisComboBox.SelectedIndex = NONE_SELECTED
 		Else
-			For beenThere = 1 To thisComboBox.Items.Count
-				If TenantPKs(beenThere) = thisTenantPK Then
-					thisComboBox.SelectedIndex = beenThere - 1
+			For tenantIndex = 1 To thisComboBox.Items.Count
+				If TenantPKs(tenantIndex) = thisTenantPK Then
+					thisComboBox.SelectedIndex = tenantIndex - 1
 					Exit For 
 				End If 
-			Next beenThere
+			Next tenantIndex
 		End If
 	End Sub	
 	
@@ -230,10 +230,10 @@ Partial Friend Class Main_Window
         Using screenGraphics As Drawing.Graphics = CreateGraphics()
             twips_x = 1440 / screenGraphics.DpiX
             twips_y = 1440 / screenGraphics.DpiY
-            Dim goodpy As Double
-            goodpy = CalcPythag(System.Windows.Forms.Screen.GetBounds(New Drawing.Rectangle(0, 0, 50, 50)).Height * (1 / screenGraphics.DpiY), System.Windows.Forms.Screen.GetBounds(New Drawing.Rectangle(0, 0, 50, 50)).Width * (1 / screenGraphics.DpiX))
-            Dim realpy As Double = Math.Sqrt(System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width * System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width + System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height * System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height)
-            dpiScale = CInt(realpy / goodpy)
+            Dim diagonalInches As Double
+            diagonalInches = CalcPythag(System.Windows.Forms.Screen.GetBounds(New Drawing.Rectangle(0, 0, 50, 50)).Height * (1 / screenGraphics.DpiY), System.Windows.Forms.Screen.GetBounds(New Drawing.Rectangle(0, 0, 50, 50)).Width * (1 / screenGraphics.DpiX))
+            Dim diagonalPixels As Double = Math.Sqrt(System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width * System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width + System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height * System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height)
+            dpiScale = CInt(diagonalPixels / diagonalInches)
 
             twips_x = twips_x * (dpiScale / 96)
             twips_y = twips_y * (dpiScale / 96)
@@ -243,8 +243,6 @@ Partial Friend Class Main_Window
 
         nextLeft = txtTenantName.Left
         setDimensions(gridTenants, txtTenantName, TENANTS_NAME_COL, 0.16, tempTenantWidth, twips_x, nextLeft, True)
-        Dim xLeft As Integer
-        xLeft = nextLeft
         setDimensions(gridTenants, txtStreet1, TENANTS_ADDRESSLINE1_COL, 0.17, tempTenantWidth, twips_x,
                       nextLeft, True)
         txtStreet2.Left = txtStreet1.Left
